@@ -1,0 +1,57 @@
+Partial Class FenetrePrincipale
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MenuStrip_FenetrePrincipale As System.Windows.Forms.MenuStrip
+    Friend WithEvents GroupBox_Connectivity As System.Windows.Forms.GroupBox
+    Friend WithEvents Lbl_gatherer As System.Windows.Forms.Label
+    Friend WithEvents Lbl_OnlineStatus_gatherer As Label_OnlineStatus
+    Friend WithEvents ToolTip_FenetrePrincipale As System.Windows.Forms.ToolTip
+    Friend WithEvents GroupBox_Sets As System.Windows.Forms.GroupBox
+    Friend WithEvents DataGridView_Editions As System.Windows.Forms.DataGridView
+    Friend WithEvents MasterBaseDataSet As System.Data.DataSet
+    Friend WithEvents BGW_Connect As System.ComponentModel.BackgroundWorker
+    Friend WithEvents ToolStrip_Edition_Selection As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButton_Edition_EditAbr As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStrip_Connect As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripButton_Connect As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripButton_Disconnect As System.Windows.Forms.ToolStripButton
+    Friend WithEvents GroupBox_Base As System.Windows.Forms.GroupBox
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButton_Abort As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BWkMAJ As System.ComponentModel.BackgroundWorker
+    Friend WithEvents ToolStrip_Base As System.Windows.Forms.ToolStrip
+    Friend WithEvents GroupBox_Info As System.Windows.Forms.GroupBox
+    Friend WithEvents Lbl_TimeRemaining As System.Windows.Forms.Label
+    Friend WithEvents Lbl_TimeElapsed As System.Windows.Forms.Label
+    Friend WithEvents Lbl_TraitedEdition_Handled As System.Windows.Forms.Label
+    Friend WithEvents Lbl_TraitedEditionCardNumber As System.Windows.Forms.Label
+    Friend WithEvents Lbl_TraitedEdition As System.Windows.Forms.Label
+    Friend WithEvents Lbl_WarningInfo_Cancel As System.Windows.Forms.Label
+    Friend WithEvents PictureBox_Warning2 As System.Windows.Forms.PictureBox
+    Friend WithEvents PanelLine As System.Windows.Forms.Panel
+    Friend WithEvents LabelInfo As System.Windows.Forms.Label
+    Friend WithEvents ProgressBar_Local As System.Windows.Forms.ProgressBar
+    Friend WithEvents Lbl_DownloadRate As System.Windows.Forms.Label
+    Friend WithEvents Lbl_Avancement_Local As System.Windows.Forms.Label
+    Friend WithEvents Lbl_Avancement As System.Windows.Forms.Label
+    Friend WithEvents ProgressBar_Total As System.Windows.Forms.ProgressBar
+    Friend WithEvents Lbl_Data_Remain As System.Windows.Forms.Label
+    Friend WithEvents Lbl_Data_Elapsed As System.Windows.Forms.Label
+    Friend WithEvents Lbl_Data_Handled As System.Windows.Forms.Label
+    Friend WithEvents Lbl_Data_Number As System.Windows.Forms.Label
+    Friend WithEvents Lbl_Data_Ed As System.Windows.Forms.Label
+    Friend WithEvents TimerMAJ As System.Windows.Forms.Timer
+    Friend WithEvents WebBrowser_Cote As System.Windows.Forms.WebBrowser
+    Friend WithEvents FichierToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SauvegarderToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OuvrirToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OptionsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExporterToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents MWSToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents MWS_TempDGV As DataGridView
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripLabel_Filtre As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripComboBox_Filter As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents ToolStripButton_RestoreSorting As System.Windows.Forms.ToolStripButton
+End Class

@@ -1,0 +1,50 @@
+Partial Class FenetrePrincipale
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents XMLToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PictureBoxCarte As System.Windows.Forms.PictureBox
+    Friend WithEvents ToolStrip_Warning As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolStripButton_Warning As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButton_Save As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButton_GetScan As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripMenuItem_Aide As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_Don As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem_APropos As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_QuoiDeNeuf As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem_Discussion As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Lbl_GroupBox_Base As System.Windows.Forms.Label
+    Friend WithEvents OctogonToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ActionsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EditerToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DownloadToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DownloadScanToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DownloadAllToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DownloadAllScanToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents DownloadScanFromListToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LabelItem_ActionsGenerales As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents LabelItem_ActionsListes As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripButton_GetPrice As System.Windows.Forms.ToolStripButton
+    Friend WithEvents DownloadPriceToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripButton_GetLegality As System.Windows.Forms.ToolStripButton
+    Friend WithEvents GetLegalityToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MicrosoftExcelXLSToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EURToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents USDToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SQLToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSplitButtonSelect As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents SelectAllToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SelectNoneToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SelectNotDownloadedToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SelectDownloadedToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SelectPromotionalToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SelectNotPromotionalToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSplitButton_Delete As System.Windows.Forms.ToolStripSplitButton
+End Class
