@@ -71,7 +71,7 @@ Public Class Edition
     End Sub
 
     Private Sub Remplissage()
-        Dim EditionDefinition(DataGridEditionColumnCount) As String
+        Dim EditionDefinition(DataGridEditionColumnCount - 1) As String
         Dim AbreviationToArray1 As String() = {}
         Dim AbreviationToArray2 As String() = {}
         Dim AbreviationToArray3 As String() = {}
@@ -355,7 +355,7 @@ Public Class Edition
             FileClose(1)
             FileClose(2)
 
-            My.Computer.FileSystem.DeleteFile(SoftwareDirectory & "\data\BoosterPacks.cfg", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
+            My.Computer.FileSystem.DeleteFile(SoftwareDirectory & "\data\BoosterPacks.cfg")
             My.Computer.FileSystem.RenameFile(SoftwareDirectory & "\data\BoosterPacks.cfg_tmp", "BoosterPacks.cfg")
         End If
     End Sub

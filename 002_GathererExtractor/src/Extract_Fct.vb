@@ -605,7 +605,7 @@ Module Extract_Fct
             ElseIf status_double_faced = "b" Then   'fuse
                 ' Face "b" tries ctl04 with the cardtextbox class, then ctl04 with flavortextbox,
                 ' then ctl03.
-                Dim t_C1 As String = "<div class=" & chr(34) & "label" & chr(34) & ">Flavor Text:</div><div id=" & chr(34) & "ctl00_ctl00_ctl00_MainContent_SubContent_SubContent_ctl04_FlavorText" & chr(34) & " class=" & chr(34) & "value" & chr(34) & "><div class=" & chr(34) & "cardtextbox" & chr(34) & " style=" & chr(34) & "padding-left:10px;" & chr(34) & ">"
+                Dim t_C1 As String = "<div class=" & chr(34) & "label" & chr(34) & ">Flavor Text:</div><div id=" & chr(34) & "ctl00_ctl00_ctl00_MainContent_SubContent_SubContent_ctl04_FlavorText" & chr(34) & " class=" & chr(34) & "value" & chr(34) & "><div class=" & chr(34) & "cardtextbox" & chr(34) & ">"
                 Dim t_C2 As String = "</div></div>"
                 Dim P1 As Integer = InStr(1, logs, t_C1, vbTextCompare) + Len(t_C1)
                 Dim P2 As Integer = InStr(P1, logs, t_C2, vbTextCompare)
@@ -613,7 +613,7 @@ Module Extract_Fct
                 If P1 > Len(t_C1) Then
                     ChaineVar = MTG_ManaIMGtoTXT(Mid(logs, P1, nbr_char), "small", True)
                 Else
-                    t_C1 = "<div class=" & chr(34) & "label" & chr(34) & ">Flavor Text:</div><div id=" & chr(34) & "ctl00_ctl00_ctl00_MainContent_SubContent_SubContent_ctl04_FlavorText" & chr(34) & " class=" & chr(34) & "value" & chr(34) & "><div class=" & chr(34) & "flavortextbox" & chr(34) & " style=" & chr(34) & "padding-left:10px;" & chr(34) & ">"
+                    t_C1 = "<div class=" & chr(34) & "label" & chr(34) & ">Flavor Text:</div><div id=" & chr(34) & "ctl00_ctl00_ctl00_MainContent_SubContent_SubContent_ctl04_FlavorText" & chr(34) & " class=" & chr(34) & "value" & chr(34) & "><div class=" & chr(34) & "flavortextbox" & chr(34) & ">"
                     t_C2 = "</div></div>"
                     P1 = InStr(1, logs, t_C1, vbTextCompare) + Len(t_C1)
                     P2 = InStr(P1, logs, t_C2, vbTextCompare)

@@ -492,7 +492,7 @@ Partial Public Class FenetrePrincipale
             ' file is deleted first. The dialog has already asked the user to confirm the
             ' overwrite.
             If System.IO.File.Exists(sauv_dlg.FileName) Then
-                My.Computer.FileSystem.DeleteFile(sauv_dlg.FileName, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                My.Computer.FileSystem.DeleteFile(sauv_dlg.FileName)
             End If
 
             objStream.SaveToFile(sauv_dlg.FileName)

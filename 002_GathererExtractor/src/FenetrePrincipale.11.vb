@@ -162,7 +162,7 @@ Partial Public Class FenetrePrincipale
                 Next
 
                 For i = 1 To LangueDispo_Abr.Length - 1
-                    header = "Flavor_" & LangueDispo_Abr(i)
+                    header = "flavor_" & LangueDispo_Abr(i)
                     Name = DataGrid_Base.Columns(header).HeaderText.ToString
                     If ListAttributs(ListAttributs.Length - 2) = True Then
                         myrange.Cells(1, c).value = Name

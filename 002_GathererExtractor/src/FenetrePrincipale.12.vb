@@ -75,8 +75,8 @@ Partial Public Class FenetrePrincipale
             End If
         Next
 
-        'Transfere la liste des codes au formulaire MWS_EXPORT si jamais.
-        MWS_Export.EditionCode_Array = List_EditionCode
+        'Transfere la liste des codes au formulaire MWS_EXPORT si jamais (editions completes seulement, comme le combobox).
+        MWS_Export.EditionCode_Array = List_EditionCode.Where(Function(code, k) List_EditionComplete(k)).ToArray
 
     End Sub
 

@@ -285,10 +285,10 @@ Partial Public Class FenetrePrincipale
             ' Old files are removed first because ADODB.Stream.SaveToFile, called without save
             ' options, fails when the target already exists.
             If File.Exists(CardsPath) = True Then
-                My.Computer.FileSystem.DeleteFile(CardsPath, UIOption.OnlyErrorDialogs, RecycleOption.DeletePermanently)
+                My.Computer.FileSystem.DeleteFile(CardsPath)
             End If
             If File.Exists(CardsPath & ".rels") = True Then
-                My.Computer.FileSystem.DeleteFile(CardsPath & ".rels", UIOption.OnlyErrorDialogs, RecycleOption.DeletePermanently)
+                My.Computer.FileSystem.DeleteFile(CardsPath & ".rels")
             End If
             F_Stream.SaveToFile(CardsPath)
             ' The relationships file is named after the set file plus ".rels", so every set writes

@@ -186,7 +186,7 @@ Partial Public Class FenetrePrincipale
         ' SaveToFile without a save option fails when the file already exists, so the old file is
         ' deleted first.
         If System.IO.File.Exists(path) Then
-            My.Computer.FileSystem.DeleteFile(path, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+            My.Computer.FileSystem.DeleteFile(path)
         End If
         fm.SaveToFile(path)
         Cursor.Current = System.Windows.Forms.Cursors.Default

@@ -51,7 +51,7 @@ Partial Public Class FenetrePrincipale
                 ' on lit la 3eme ligne pour connaitre le nombre d'editions / exemplaires de cartes presents dans cette BDD
                 If IsNumeric(strLine) Then assembly_setinfo = CInt(strLine) Else assembly_setinfo = 1
             End If
-            If iLine > 3 Or (iLine = 3 And assembly_setinfo = 1) Then
+            If iLine > 3 Or (iLine = 3 And Not IsNumeric(strLine)) Then
                 '(if iline = 3 = nombre de ligne)
                 Try
                     Dim rowCard As DataRow = MasterBaseDataSet.Tables("card").NewRow()
@@ -146,7 +146,7 @@ Partial Public Class FenetrePrincipale
         MenuStrip_FenetrePrincipale.Enabled = True
 
         ' Si la BDD a ete sauvee
-        If _bdd_file_from_temp = True Then My.Computer.FileSystem.DeleteFile(_temporary_path, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
+        If _bdd_file_from_temp = True Then My.Computer.FileSystem.DeleteFile(_temporary_path)
 
         ' Le fichier est lourdement corrompu
         If _bdd_had_bug Then MsgBox(Lbl_LT(6, 6), MsgBoxStyle.Exclamation)
@@ -330,7 +330,7 @@ Partial Public Class FenetrePrincipale
         If Options_Scan_CreateSubDir.Value = True Then
             assembly_nomDossierEdition = GetEditionDir(TempRow, False)
         Else
-            assembly_nomDossierEdition = ""
+            assembly_nomDossierEdition = "\"
         End If
 
         Dim assembly_nomCarte As String, assembly_nomVariation As String = ""

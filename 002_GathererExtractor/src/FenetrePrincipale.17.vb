@@ -1,4 +1,3 @@
-Imports System.IO.File
 Imports System.Runtime.Serialization.Formatters.Binary
 Imports System.Threading
 Imports Microsoft.VisualBasic.FileIO
@@ -26,7 +25,7 @@ Partial Public Class FenetrePrincipale
          URL_Good_2 = Replace(Replace(URL_scryfall_scan, "[card_number]", Temp_Value_6(1)), "[scryfall_setcode]", LCase(Temp_Value_6(0)))
          URL_Good_3 = Replace(Replace(URL_scryfall_scan, "[card_number]", Temp_Value_6(1) & "a"), "[scryfall_setcode]", LCase(Temp_Value_6(0)))
       Else
-         Dim Temp_Value_13 As Integer = MasterBaseDataSet.Tables("card").Rows(ii).Item("id")
+         Dim Temp_Value_13 As Integer = Val(MasterBaseDataSet.Tables("card").Rows(ii).Item("id"))
          If Temp_Value_13 = 247125 Then
             Temp_Value_13 = 247122
          End If

@@ -250,7 +250,7 @@ Partial Public Class FenetrePrincipale
         If _source_changed Then
             ' The notice names the set code and card, the requested language, and the default
             ' language that was shown instead.
-            Me.Invoke(New deleg2(AddressOf ak), New Object() {Global_Variables.Lbl_LT(4, 13) + " [" + MasterBaseDataSet.Tables("card").Rows(ii)("set_code") + "] " + MasterBaseDataSet.Tables("card").Rows(ii)("name") + " : " + Global_Variables.LangueDispo_name(Array.IndexOf(Global_Variables.LangueDispo_Abr, Global_Variables.Options_Scan_Language.Value)) + " " + Global_Variables.Lbl_LT(4, 15) + Global_Variables.LangueDispo_name(Array.IndexOf(Global_Variables.LangueDispo_Abr, Global_Variables.Options_Scan_Language.DefaultValue))})
+            Me.Invoke(New deleg2(AddressOf TraitementIOStreamReader), New Object() {Global_Variables.Lbl_LT(4, 13) + " [" + MasterBaseDataSet.Tables("card").Rows(ii)("set_code") + "] " + MasterBaseDataSet.Tables("card").Rows(ii)("name") + " : " + Global_Variables.LangueDispo_name(Array.IndexOf(Global_Variables.LangueDispo_Abr, Global_Variables.Options_Scan_Language.Value)) + " " + Global_Variables.Lbl_LT(4, 15) + Global_Variables.LangueDispo_name(Array.IndexOf(Global_Variables.LangueDispo_Abr, Global_Variables.Options_Scan_Language.DefaultValue))})
         End If
     End Sub
 

@@ -344,7 +344,7 @@ Partial Public Class FenetrePrincipale
                     Next
                     scan_Sub_dir = GetEditionDir(NewRow, False)
                 Else
-                    scan_Sub_dir = ""
+                    scan_Sub_dir = "\"
                 End If
 
                 Variation = ""

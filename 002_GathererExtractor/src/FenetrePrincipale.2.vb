@@ -28,9 +28,7 @@ Partial Public Class FenetrePrincipale
             Try
                 ' Any failure here, including a missing file, is ignored so closing always
                 ' continues.
-                My.Computer.FileSystem.DeleteFile(_temporary_path,
-                                      FileIO.UIOption.OnlyErrorDialogs,
-                                      FileIO.RecycleOption.DeletePermanently)
+                My.Computer.FileSystem.DeleteFile(_temporary_path)
             Catch ex As Exception
 
             End Try

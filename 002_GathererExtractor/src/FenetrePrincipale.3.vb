@@ -375,9 +375,8 @@ Partial Public Class FenetrePrincipale
             ToolStripMenuItem1.Text = LangueDispo_name(Indexe)
             ToolStripMenuItem1.Tag = LangueDispo_Abr(Indexe)
             ToolStripMenuItem1.Image = LangueDispo_Flag(Indexe)
-            ' Uses MouseDown, not Click, and one handler serves both the language items and Quit.
-            ' The handler tells them apart by Tag, so no language abbreviation may be "quit".
-            AddHandler ToolStripMenuItem1.MouseDown, AddressOf ToolStripMenuItem1_Click
+            ' Uses MouseDown, not Click: a click would close the drop-down before several languages are ticked.
+            AddHandler ToolStripMenuItem1.MouseDown, AddressOf Language_MouseDown
             ' The "EN" item starts checked and disabled, so it cannot be clicked.
             If LangueDispo_Abr(Indexe) = "EN" Then
                 ToolStripMenuItem1.Checked = True
@@ -395,7 +394,7 @@ Partial Public Class FenetrePrincipale
         Dim ToolStripMenuItemQuit1 As New System.Windows.Forms.ToolStripMenuItem
         ToolStripMenuItemQuit1.Text = Lbl_LT(3, 30)
         ToolStripMenuItemQuit1.Tag = "quit"
-        AddHandler ToolStripMenuItemQuit1.MouseDown, AddressOf ToolStripMenuItem1_Click
+        AddHandler ToolStripMenuItemQuit1.MouseDown, AddressOf LanguageQuit_MouseDown
         ToolStripSplitButtonLanguage.DropDownItems.Add(ToolStripMenuItemQuit1)
 
 

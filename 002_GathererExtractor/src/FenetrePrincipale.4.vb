@@ -265,7 +265,7 @@ Partial Public Class FenetrePrincipale
         Try
             ' The worker thread cannot touch controls, so every UI update goes through Invoke,
             ' which blocks until the form thread has run it.
-            Me.Invoke(New deleg2(AddressOf Goto_url), Lbl_LT(4, 2) & " (" & URL_gatherer & ")")
+            Me.Invoke(New deleg2(AddressOf TraitementIOStreamReader), Lbl_LT(4, 2) & " (" & URL_gatherer & ")")
             Me.Invoke(New deleg3(AddressOf Update_Status), 1, URL_gatherer)
             URL_source = Get_Set(URL_gatherer)
             If Not String.IsNullOrWhiteSpace(URL_source) Then
@@ -288,7 +288,7 @@ Partial Public Class FenetrePrincipale
             Me.Invoke(New deleg3(AddressOf Update_Status), 0, URL_gatherer)
         End Try
         If Has_error_code Then
-            Me.Invoke(New deleg2(AddressOf Look_for_setcode), Lbl_LT(4, 3))
+            Me.Invoke(New deleg2(AddressOf TraitementIOStreamReader), Lbl_LT(4, 3))
             Traitement_Set(URL_source, URL_gatherer)
         End If
         worker.ReportProgress(60)
@@ -304,7 +304,7 @@ Partial Public Class FenetrePrincipale
         Has_error_code = False
 
         Try
-            Me.Invoke(New deleg2(AddressOf Goto_url), Lbl_LT(4, 2) & " (" & URL_scryfall_portal & ")")
+            Me.Invoke(New deleg2(AddressOf TraitementIOStreamReader), Lbl_LT(4, 2) & " (" & URL_scryfall_portal & ")")
             Me.Invoke(New deleg3(AddressOf Update_Status), 1, URL_scryfall_portal)
             URL_source = Get_Set(URL_scryfall_portal)
             If Not String.IsNullOrWhiteSpace(URL_source) Then
@@ -324,7 +324,7 @@ Partial Public Class FenetrePrincipale
             Me.Invoke(New deleg3(AddressOf Update_Status), 0, URL_scryfall_portal)
         End Try
         If Has_error_code Then
-            Me.Invoke(New deleg2(AddressOf Look_for_ID_scryfall), Lbl_LT(4, 3))
+            Me.Invoke(New deleg2(AddressOf TraitementIOStreamReader), Lbl_LT(4, 3))
             ' The portal only probes availability; set data is then read from URL_scryfall, with
             ' no page text passed in.
             Traitement_Set(Nothing, URL_scryfall)

@@ -200,7 +200,7 @@ Partial Public Class FenetrePrincipale
         ' line.
         Dim temp As New BitmapFast(1, 1, SoftwareDirectory + "/~tempPics.jpg")
 
-        My.Computer.FileSystem.DeleteFile(SoftwareDirectory + "/~tempPics.jpg", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+        My.Computer.FileSystem.DeleteFile(SoftwareDirectory + "/~tempPics.jpg")
 
         ' When a rescue was flagged, the function ends without a Return and the caller receives
         ' Nothing.
@@ -279,7 +279,7 @@ Partial Public Class FenetrePrincipale
             IO_Reader.Dispose()
             IO_Reader = Nothing
 
-            My.Computer.FileSystem.DeleteFile(SoftwareDirectory + "/LogsGatherer.txt", FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+            My.Computer.FileSystem.DeleteFile(SoftwareDirectory + "/LogsGatherer.txt")
 
         End If
 

@@ -4,8 +4,6 @@ Imports Gatherer_Extractor.Global_Functions
 Partial Public Class FenetrePrincipale
     Inherits System.Windows.Forms.Form
 
-    Private Declare Function GetTickCount Lib "kernel32" () As Int32
-
 
     Public Sub Check_fully_info()
         Dim NameS() As String
@@ -92,12 +90,12 @@ Partial Public Class FenetrePrincipale
             If Unfully = 1 Then
                 ' Invoke runs the label update on the thread that owns the form, so this also
                 ' works when called from the background worker.
-                Me.Invoke(New deleg2(AddressOf MySetProperty_TextLaunchingMAJ), Unfully.ToString & " " & Lbl_LT(6, 2))
+                Me.Invoke(New deleg2(AddressOf WarningInfo_Edition), Unfully.ToString & " " & Lbl_LT(6, 2))
             Else
-                Me.Invoke(New deleg2(AddressOf MySetProperty_TextLaunchingMAJ), Unfully.ToString & " " & Lbl_LT(6, 3))
+                Me.Invoke(New deleg2(AddressOf WarningInfo_Edition), Unfully.ToString & " " & Lbl_LT(6, 3))
             End If
         Else
-            Me.Invoke(New deleg2(AddressOf MySetProperty_TextLaunchingMAJ), "")
+            Me.Invoke(New deleg2(AddressOf WarningInfo_Edition), "")
         End If
 
     End Sub
@@ -372,7 +370,7 @@ Partial Public Class FenetrePrincipale
         End If
 
         'changelabel
-        Me.Invoke(New deleg2(AddressOf MySetProperty_TextLaunchingMAJ), Lbl_LT(6, 5))
+        Me.Invoke(New deleg2(AddressOf WarningInfo_Cancel), Lbl_LT(6, 5))
 
         ' CancelAsync only sets CancellationPending; the work stops only where Treatment_MAJ
         ' checks it.

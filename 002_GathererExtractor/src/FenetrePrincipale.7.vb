@@ -104,7 +104,7 @@ Partial Public Class FenetrePrincipale
 
                     Invoke(New deleg2(AddressOf Update_Lbl_Data_Ed), MasterBaseDataSet.Tables("set").Rows(_EditionSelected_Row(selected_edition_before))(code_site))
 
-                    Invoke(New deleg2(AddressOf Update_Lbl_Data_SetSearch), Lbl_LT(4, 6) + " " + MasterBaseDataSet.Tables("set").Rows(_EditionSelected_Row(selected_edition_before))("name"))
+                    Invoke(New deleg2(AddressOf TraitementIOStreamReader), Lbl_LT(4, 6) + " " + MasterBaseDataSet.Tables("set").Rows(_EditionSelected_Row(selected_edition_before))("name"))
 
                     If nbre_tache = 1 Or nbre_tache = 2 Or nbre_tache = 3 Or nbre_tache = 4 Then
 
@@ -848,7 +848,7 @@ Partial Public Class FenetrePrincipale
 
                         If (Options_HandleTokens.Value = 1 Or Options_HandleTokens.Value = 2) Then
 
-                            Invoke(New deleg2(AddressOf Update_Lbl_Data_TokenSearch), Lbl_LT(4, 18) + " " + MasterBaseDataSet.Tables("set").Rows(_EditionSelected_Row(selected_edition_before))("name"))
+                            Invoke(New deleg2(AddressOf TraitementIOStreamReader), Lbl_LT(4, 18) + " " + MasterBaseDataSet.Tables("set").Rows(_EditionSelected_Row(selected_edition_before))("name"))
 
                             '----------------------------------------------------
                             '
@@ -1206,7 +1206,7 @@ Partial Public Class FenetrePrincipale
 
                                 If not_on_gatherer = True Then
 
-                                    Invoke(New deleg2(AddressOf Update_Lbl_Data_CardData), Lbl_LT(4, 13) + " [" + MasterBaseDataSet.Tables("card").Rows(variation_stored_value)("set_code") + "] " + MasterBaseDataSet.Tables("card").Rows(variation_stored_value)("name"))
+                                    Invoke(New deleg2(AddressOf TraitementIOStreamReader), Lbl_LT(4, 13) + " [" + MasterBaseDataSet.Tables("card").Rows(variation_stored_value)("set_code") + "] " + MasterBaseDataSet.Tables("card").Rows(variation_stored_value)("name"))
 
 
                                     fully_handled_card = False
@@ -1713,7 +1713,7 @@ Partial Public Class FenetrePrincipale
 
                             Else
 
-                                Invoke(New deleg2(AddressOf Update_Lbl_Data_CardScan), Lbl_LT(4, 13) + " [" + MasterBaseDataSet.Tables("card").Rows(variation_stored_value)("set_code") + "] " + MasterBaseDataSet.Tables("card").Rows(variation_stored_value)("name"))
+                                Invoke(New deleg2(AddressOf TraitementIOStreamReader), Lbl_LT(4, 13) + " [" + MasterBaseDataSet.Tables("card").Rows(variation_stored_value)("set_code") + "] " + MasterBaseDataSet.Tables("card").Rows(variation_stored_value)("name"))
 
                                 Scan_Dir_Sub_card = ""
                                 Scan_saved_FileName_card_standard = ""
@@ -1724,7 +1724,7 @@ Partial Public Class FenetrePrincipale
 
                                 Else
 
-                                    Scan_Dir_Sub_card = ""
+                                    Scan_Dir_Sub_card = "\"
 
                                 End If
 
@@ -1842,7 +1842,7 @@ Partial Public Class FenetrePrincipale
                 '
                 '----------------------------------------------------
 
-                Invoke(New deleg2(AddressOf Update_Lbl_Data_Saving), Lbl_LT(4, 14) + "...")
+                Invoke(New deleg2(AddressOf TraitementIOStreamReader), Lbl_LT(4, 14) + "...")
                 ' A temporary save runs after every edition, cancelled ones included, and the
                 ' worker waits for it through _saved.
                 Invoke(New deleg5(AddressOf Temporary_Save_Base))
@@ -1881,7 +1881,7 @@ Partial Public Class FenetrePrincipale
                     Dim Scan_file_img_temp_card_Standard_Saved As String
 
 
-                    Invoke(New deleg2(AddressOf Update_Lbl_Data_CardImage), Lbl_LT(4, 13) + " [" + MasterBaseDataSet.Tables("card").Rows(variation_stored_value)("set_code") + "] " + MasterBaseDataSet.Tables("card").Rows(variation_stored_value)("name"))
+                    Invoke(New deleg2(AddressOf TraitementIOStreamReader), Lbl_LT(4, 13) + " [" + MasterBaseDataSet.Tables("card").Rows(variation_stored_value)("set_code") + "] " + MasterBaseDataSet.Tables("card").Rows(variation_stored_value)("name"))
 
                     Dir_img_temp_card = ""
                     Scan_file_img_temp_card_Standard_Saved = ""
@@ -1892,7 +1892,7 @@ Partial Public Class FenetrePrincipale
 
                     Else
 
-                        Dir_img_temp_card = ""
+                        Dir_img_temp_card = "\"
 
                     End If
 
@@ -1986,7 +1986,7 @@ Partial Public Class FenetrePrincipale
 
                 Else
 
-                    Invoke(New deleg2(AddressOf Update_Lbl_Data_CardPrice), Lbl_LT(4, 13) + " [" + MasterBaseDataSet.Tables("card").Rows(variation_stored_value)("set_code") + "] " + MasterBaseDataSet.Tables("card").Rows(variation_stored_value)("name"))
+                    Invoke(New deleg2(AddressOf TraitementIOStreamReader), Lbl_LT(4, 13) + " [" + MasterBaseDataSet.Tables("card").Rows(variation_stored_value)("set_code") + "] " + MasterBaseDataSet.Tables("card").Rows(variation_stored_value)("name"))
 
                     card_tempRow = MasterBaseDataSet.Tables("card").NewRow
 
@@ -2058,10 +2058,10 @@ Partial Public Class FenetrePrincipale
 
                 Try
 
-                    ' The list comes from column 0 of "banned_card". If that fails, a single name
+                    ' The list comes from the text column of "banned_card". If that fails, a single name
                     ' is read from row 0 of "banned_cards", and if that fails too the list is
                     ' empty. The restricted and commander lists below use the same fallback.
-                    Cards_arrayFormat_banned = DataColumnToArray(FormatDataSet(iFormat).Tables("banned_card"), 0)
+                    Cards_arrayFormat_banned = DataColumnToArray(FormatDataSet(iFormat).Tables("banned_card"), "banned_card_Text")
 
                 Catch ex As Exception
 
@@ -2081,7 +2081,7 @@ Partial Public Class FenetrePrincipale
 
                 Try
 
-                    Cards_arrayFormat_restricted = DataColumnToArray(FormatDataSet(iFormat).Tables("restricted_card"), 0)
+                    Cards_arrayFormat_restricted = DataColumnToArray(FormatDataSet(iFormat).Tables("restricted_card"), "restricted_card_Text")
 
                 Catch ex As Exception
 
@@ -2098,7 +2098,7 @@ Partial Public Class FenetrePrincipale
                 End Try
 
                 Try
-                    Cards_arrayFormat_commander = DataColumnToArray(FormatDataSet(iFormat).Tables("banned_commander"), 0)
+                    Cards_arrayFormat_commander = DataColumnToArray(FormatDataSet(iFormat).Tables("banned_commander"), "banned_commander_Text")
 
                 Catch ex As Exception
 
@@ -2120,7 +2120,7 @@ Partial Public Class FenetrePrincipale
 
                     variation_stored_value = Array.IndexOf(ReadArray, ReadArray3(card_index))
 
-                    Invoke(New deleg2(AddressOf Update_Lbl_Data_Legality), Lbl_LT(3, 20) + " [" + AvailableFormatCode(iFormat) + "] " + AvailableFormatNametxt(iFormat) + "  " + Chr(151) + "  " + Lbl_LT(4, 13) + " " + MasterBaseDataSet.Tables("card").Rows(variation_stored_value)("name"))
+                    Invoke(New deleg2(AddressOf TraitementIOStreamReader), Lbl_LT(3, 20) + " [" + AvailableFormatCode(iFormat) + "] " + AvailableFormatNametxt(iFormat) + "  " + Chr(151) + "  " + Lbl_LT(4, 13) + " " + MasterBaseDataSet.Tables("card").Rows(variation_stored_value)("name"))
 
                     counter_legality = 0
 
@@ -2331,7 +2331,7 @@ Partial Public Class FenetrePrincipale
             ReadArray3 = DataColumnToArray(All_urls_double_array, "id")
             ReadArray4 = New String() {}
 
-            ReadArray4 = DataColumnToArray(MasterBaseDataSet.Tables("set"), "name")
+            ReadArray4 = DataColumnToArray(MasterBaseDataSet.Tables("set"), "name_gatherer")
 
             card_index = 0
 
@@ -2339,7 +2339,7 @@ Partial Public Class FenetrePrincipale
 
                 variation_stored_value = Array.IndexOf(ReadArray, ReadArray3(card_index))
 
-                Invoke(New deleg2(AddressOf Update_Lbl_Data_Original), Lbl_LT(4, 13) + " [" + MasterBaseDataSet.Tables("card").Rows(variation_stored_value)("set_code") + "] " + MasterBaseDataSet.Tables("card").Rows(variation_stored_value)("name"))
+                Invoke(New deleg2(AddressOf TraitementIOStreamReader), Lbl_LT(4, 13) + " [" + MasterBaseDataSet.Tables("card").Rows(variation_stored_value)("set_code") + "] " + MasterBaseDataSet.Tables("card").Rows(variation_stored_value)("name"))
 
                 counter_legality = 0
 
@@ -2351,7 +2351,7 @@ Partial Public Class FenetrePrincipale
                 ' ends at the first different name or at the end of the table.
                 Do While All_urls_double_array.Rows(card_index + counter_legality)("name") = All_urls_double_array.Rows(card_index)("name")
 
-                    ' The card's set column is matched against the set table's "name" column, and
+                    ' The card's set column is matched against the set table's "name_gatherer" column, and
                     ' the match gives the set row for date_num.
                     selected_edition_before = Array.IndexOf(ReadArray4, All_urls_double_array.Rows(card_index + counter_legality)("set"))
 
@@ -2424,7 +2424,7 @@ Partial Public Class FenetrePrincipale
                 Else
 
 
-                    Invoke(New deleg2(AddressOf Update_Lbl_Data_Harmonize), Lbl_LT(4, 13) + " [" + ARTTableItems2(index_ability)("set_code") + "] " + ARTTableItems2(index_ability)("name"))
+                    Invoke(New deleg2(AddressOf TraitementIOStreamReader), Lbl_LT(4, 13) + " [" + ARTTableItems2(index_ability)("set_code") + "] " + ARTTableItems2(index_ability)("name"))
 
 
                     If index_main_id > -1 Then

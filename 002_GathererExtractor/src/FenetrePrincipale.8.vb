@@ -5,20 +5,14 @@ Imports System.Data.OleDb
 Partial Public Class FenetrePrincipale
     Inherits System.Windows.Forms.Form
 
-    'Timers
-    ''' <summary>
-    ''' GetTickCount returns milliseconds since system start as a 32-bit Integer.
-    ''' </summary>
-    Private Declare Function GetTickCount Lib "kernel32" () As Integer
-
     Private Sub BWkMAJ_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BWkMAJ.RunWorkerCompleted
         If e.Cancelled Then
-            Me.Invoke(New deleg2(AddressOf AddLblInfo), New Object() {""})
-            Me.Invoke(New deleg2(AddressOf AddImportantInfo), New Object() {Lbl_LT(4, 7)})
+            Me.Invoke(New deleg2(AddressOf TraitementIOStreamReader), New Object() {""})
+            Me.Invoke(New deleg2(AddressOf TraitementIOStreamReader), New Object() {Lbl_LT(4, 7)})
         ElseIf e.Result = 1 Then
-            Me.Invoke(New deleg2(AddressOf AddLblInfo), New Object() {Lbl_LT(4, 9)})
+            Me.Invoke(New deleg2(AddressOf TraitementIOStreamReader), New Object() {Lbl_LT(4, 9)})
         Else
-            Me.Invoke(New deleg2(AddressOf AddImportantInfo), New Object() {Lbl_LT(4, 16)})
+            Me.Invoke(New deleg2(AddressOf TraitementIOStreamReader), New Object() {Lbl_LT(4, 16)})
         End If
 
         Lbl_WarningInfo_Cancel.Visible = False

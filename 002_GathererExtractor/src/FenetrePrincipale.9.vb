@@ -129,10 +129,10 @@ Partial Public Class FenetrePrincipale
                 For i As Integer = 0 To ColumnNames_Sets.Length - 1
                     Txte = ColumnNames_Sets(i) & " text"
 
-                    ' Column 5 is expanded into sixteen columns, each named from the configured
+                    ' Column 4 is expanded into sixteen columns, each named from the configured
                     ' name plus a suffix. The last one has no comma because the check below adds
                     ' it only when a later column is enabled.
-                    If i = 5 Then
+                    If i = 4 Then
                         Txte = ColumnNames_Sets(i) & "_nM text,"
                         Txte &= vbCr
 
@@ -216,24 +216,24 @@ Partial Public Class FenetrePrincipale
                 ' configured name followed by the language abbreviation.
                 For i As Integer = 1 To LangueDispo_Abr.Length - 1
                     Txte = ColumnNames_Cards(ColumnEnabled_Cards.Length - 5) & LangueDispo_Abr(i) & " text"
-                    ' The trailing comma after the last language depends only on whether the next
-                    ' group is enabled; later groups are not checked.
-                    If i < LangueDispo_Abr.Length - 1 Or ColumnEnabled_Cards(ColumnEnabled_Cards.Length - 4) = True Then Txte &= ","
+                    ' The trailing comma after the last language depends on whether any later
+                    ' group is enabled.
+                    If i < LangueDispo_Abr.Length - 1 Or Array.IndexOf(ColumnEnabled_Cards, True, ColumnEnabled_Cards.Length - 4) > -1 Then Txte &= ","
                     If ColumnEnabled_Cards(ColumnEnabled_Cards.Length - 5) Then backup.WriteText(Txte & vbCr)
                 Next i
                 For i As Integer = 1 To LangueDispo_Abr.Length - 1
                     Txte = ColumnNames_Cards(ColumnEnabled_Cards.Length - 4) & LangueDispo_Abr(i) & " text"
-                    If i < LangueDispo_Abr.Length - 1 Or ColumnEnabled_Cards(ColumnEnabled_Cards.Length - 3) = True Then Txte &= ","
+                    If i < LangueDispo_Abr.Length - 1 Or Array.IndexOf(ColumnEnabled_Cards, True, ColumnEnabled_Cards.Length - 3) > -1 Then Txte &= ","
                     If ColumnEnabled_Cards(ColumnEnabled_Cards.Length - 4) Then backup.WriteText(Txte & vbCr)
                 Next i
                 For i As Integer = 1 To LangueDispo_Abr.Length - 1
                     Txte = ColumnNames_Cards(ColumnEnabled_Cards.Length - 3) & LangueDispo_Abr(i) & " text"
-                    If i < LangueDispo_Abr.Length - 1 Or ColumnEnabled_Cards(ColumnEnabled_Cards.Length - 2) = True Then Txte &= ","
+                    If i < LangueDispo_Abr.Length - 1 Or Array.IndexOf(ColumnEnabled_Cards, True, ColumnEnabled_Cards.Length - 2) > -1 Then Txte &= ","
                     If ColumnEnabled_Cards(ColumnEnabled_Cards.Length - 3) Then backup.WriteText(Txte & vbCr)
                 Next i
                 For i As Integer = 1 To LangueDispo_Abr.Length - 1
                     Txte = ColumnNames_Cards(ColumnEnabled_Cards.Length - 2) & LangueDispo_Abr(i) & " text"
-                    If i < LangueDispo_Abr.Length - 1 Or ColumnEnabled_Cards(ColumnEnabled_Cards.Length - 1) = True Then Txte &= ","
+                    If i < LangueDispo_Abr.Length - 1 Or Array.IndexOf(ColumnEnabled_Cards, True, ColumnEnabled_Cards.Length - 1) > -1 Then Txte &= ","
                     If ColumnEnabled_Cards(ColumnEnabled_Cards.Length - 2) Then backup.WriteText(Txte & vbCr)
                 Next i
                 ' Legality is the last group in the table, so its final column never gets a comma.
@@ -645,11 +645,11 @@ Partial Public Class FenetrePrincipale
                 If OnCardToAll = True Then
                     Dim TempFile() As String
                     ' Per-set files go in the same folder as the chosen file, since DirLoc keeps a
-                    ' trailing backslash.
-                    TempFile = Split(BackupFile.FileName, "\")
+                    ' trailing separator.
+                    TempFile = Split(BackupFile.FileName, IO.Path.DirectorySeparatorChar)
                     Dim DirLoc As String = ""
                     For i As Integer = 0 To TempFile.Length - 2
-                        DirLoc &= TempFile(i) & "\"
+                        DirLoc &= TempFile(i) & IO.Path.DirectorySeparatorChar
                     Next i
 
                     Dim CardID As String
@@ -660,14 +660,14 @@ Partial Public Class FenetrePrincipale
                         CardID = DirLoc & Replace(Replace(Replace(Replace(TempTabEx(i), "/", "-"), "\", "-"), ":", ""), """", "") & ".sql"
                         ' SaveToFile with default options fails if the file already exists, so any
                         ' existing file is deleted first. The same applies to the main file below.
-                        If IO.File.Exists(CardID) Then My.Computer.FileSystem.DeleteFile(CardID, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                        If IO.File.Exists(CardID) Then My.Computer.FileSystem.DeleteFile(CardID)
                         backupX(i).SaveToFile(CardID)
                     Next i
                 End If
 
                 ' The main file is saved in both modes. In per-set mode it holds only the two
                 ' CREATE TABLE statements.
-                If IO.File.Exists(BackupFile.FileName) Then My.Computer.FileSystem.DeleteFile(BackupFile.FileName, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                If IO.File.Exists(BackupFile.FileName) Then My.Computer.FileSystem.DeleteFile(BackupFile.FileName)
                 backup.SaveToFile(BackupFile.FileName)
                 ' The wait cursor is reset only on this path. Cancelling either dialog never sets
                 ' it.

@@ -9,7 +9,8 @@ Module Global_Functions
 
     Public Sub RunUrl(ByVal sUrl As String)
         Dim proc = New Process
-        Process.Start(sUrl, String.Empty)
+        ' Mono cannot shell-execute a URL: on Unix the desktop's opener gets it.
+        If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start(New ProcessStartInfo("xdg-open", sUrl) With {.UseShellExecute = False}) Else Process.Start(sUrl, String.Empty)
         proc.Dispose()
     End Sub
 
@@ -147,7 +148,7 @@ Module Global_Functions
             ' Keeps only the file name after the language folder. The leading backslash is removed
             ' on the next line.
             filename = Mid(fileEntry, Len(Sic) + 1)
-            filename = Replace(filename, "\", "")
+            filename = Replace(Replace(filename, "\", ""), "/", "")
             splits = Split(filename, ".")
             If File.Exists(fileEntry) Then
                 If splits(splits.Length - 1) = "lang" Then

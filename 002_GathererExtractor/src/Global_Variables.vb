@@ -38,7 +38,7 @@ Public Module Global_Variables
     ''' keep the same length and order.
     ''' </summary>
     Public LangueDispo_Abr() As String = {"EN", "CN", "TW", "FR", "DE", "IT", "JP", "PT", "RU", "ES", "KO"}
-    Public LangueDispo_AbrSryfall() As String = {"en", "zht", "zhs", "fr", "de", "it", "ja", "pt", "ru", "es", "ko"}
+    Public LangueDispo_AbrSryfall() As String = {"en", "zhs", "zht", "fr", "de", "it", "ja", "pt", "ru", "es", "ko"}
     Public LangueDispo_Full() As String = {"English", "简体中文", "繁體中文", "Français", "Deutsch", "Italiano", "日本語", "Português", "Русский", "Español", "한국어"}
     Public LangueDispo_Flag() As Bitmap = {My.Resources.lang_EN, My.Resources.lang_CN, My.Resources.lang_TW, My.Resources.lang_FR, My.Resources.lang_DE, My.Resources.lang_IT, My.Resources.lang_JP, My.Resources.lang_PT, My.Resources.lang_RU, My.Resources.lang_ES, My.Resources.lang_KO}
     '************************************************************
@@ -192,7 +192,7 @@ Public Module Global_Variables
     Public DefaultValue_XMLCards() As String = {"id", "name", "set", "type", "rarity", "manacost", "converted_manacost", "power", "toughness", "loyalty", "ability", "flavor", "variation", "artist", "number", "rating", "ruling", "color", "generated_mana", "pricing_EUR", "pricing_USD", "pricing_TIX", "back_id", "watermark", "print_number", "is_original", "color_identity", "name_", "type_", "ability_", "flavor_", "legality_"}
 
     Public Options_Name_SQLSets As New OptionString("SQL_SetName", "Nsets")
-    Public Options_Name_SQLCards As New OptionString("SQL_SetName", "Ncards")
+    Public Options_Name_SQLCards As New OptionString("SQL_CardName", "Ncards")
     Public DefaultValue_SQLSets() As String = {"Nname", "Ncode", "Ndate", "Nis_promo", "Nboosterpack"}
     Public DefaultValue_SQLCards() As String = {"Nid", "Nname", "Nset", "Ntype", "Nrarity", "Nmanacost", "Nconverted_manacost", "Npower", "Ntoughness", "Nloyalty", "Nability", "Nflavor", "Nvariation", "Nartist", "Nnumber", "Nrating", "Nruling", "Ncolor", "Ngenerated_mana", "Npricing_EUR", "Npricing_USD", "Npricing_TIX", "Nback_id", "Nwatermark", "Nprint_number", "Nis_original", "Ncolor_identity", "Nname_", "Ntype_", "Nability_", "Nflavor_", "Nlegality_"}
 

@@ -545,7 +545,7 @@ Partial Public Class Options
                 Tool_It.Text = LangueDispo_name(i)
                 Tool_It.Tag = LangueDispo_Abr(i)
                 Tool_It.Image = DirectCast(LangueDispo_Flag(i), Image)
-                AddHandler Tool_It.MouseDown, AddressOf LangueToolStripMenuItem_MouseDown
+                AddHandler Tool_It.MouseDown, AddressOf Language_MouseDown
                 ' The "EN" entry is shown checked and disabled, so it cannot be picked from this
                 ' menu.
                 If LangueDispo_Abr(i) = "EN" Then
@@ -560,7 +560,7 @@ Partial Public Class Options
             Dim Tool_Quit As New ToolStripMenuItem
             Tool_Quit.Text = Lbl_LT(3, 30)
             Tool_Quit.Tag = "quit"
-            AddHandler Tool_Quit.MouseDown, AddressOf ToolStripSplitButtonLangueQuitter_MouseDown
+            AddHandler Tool_Quit.MouseDown, AddressOf LanguageQuit_MouseDown
             .DropDownItems.Add(Tool_Quit)
 
         End With

@@ -392,6 +392,11 @@ Partial Public Class Options
             .Value = ComboBox_MWS_Sort.SelectedIndex
             If .Value <> .PreviousValue Then .WriteToFile()
         End With
+        With Options_OCTGN_Sorting
+            .PreviousValue = .Value
+            .Value = ComboBox_OCTGN2_Sort.SelectedIndex
+            If .Value <> .PreviousValue Then .WriteToFile()
+        End With
         With Options_MWS_WithFlavour
             .PreviousValue = .Value
             .Value = CheckBox_WithFlavourText.Checked

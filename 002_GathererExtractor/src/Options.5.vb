@@ -111,7 +111,7 @@ Partial Public Class Options
         Dim writepath As String
         ' Only the "\name_official\" folder segment is swapped, e.g. "...\name_official\x.xml"
         ' with name_type "name" becomes "...\name\x.xml".
-        writepath = Replace(AvailableFormatPath(ii), "\name_official\", "\" & name_type & "\")
+        writepath = Replace(Replace(AvailableFormatPath(ii), "/", "\"), "\name_official\", "\" & name_type & "\")
 
         ReDim SetFormatArray(-1)
         SetFormatArray = DataColumnToArray(FenetrePrincipale.MasterBaseDataSet.Tables("set"), "name_gatherer")
@@ -183,9 +183,9 @@ Partial Public Class Options
                 For i = 0 To FormatDataSet(ii).Tables("setlist_in_format").Rows.Count - 1
                     If Not String.IsNullOrEmpty(FormatDataSet(ii).Tables("setlist_in_format").Rows(i)("set_name_gatherer")) Then
                         ' found is used as a row index into the set table, so this array must list
-                        ' name_gatherer in the table's row order.
+                        ' name_gatherer in the table's row order. A set that is not loaded keeps its stored name.
                         found = Array.IndexOf(SetFormatArray, FormatDataSet(ii).Tables("setlist_in_format").Rows(i)("set_name_gatherer"))
-                        xmlLine = "<set><![CDATA[" + FenetrePrincipale.MasterBaseDataSet.Tables("set").Rows(found).Item(Name_ForSearch) + "]]></set>"
+                        xmlLine = "<set><![CDATA[" + If(found > -1, FenetrePrincipale.MasterBaseDataSet.Tables("set").Rows(found).Item(Name_ForSearch), FormatDataSet(ii).Tables("setlist_in_format").Rows(i)("set_name_gatherer")) + "]]></set>"
                         .WriteText(xmlLine & vbCr, ADODB.StreamWriteEnum.adWriteChar)
                     Else
                         ' A set row with an empty name still writes an empty set element, so the

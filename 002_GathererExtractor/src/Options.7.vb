@@ -434,6 +434,7 @@ Partial Public Class Options
 
         Options_MWS_Sorting.RestoreDefault()
         Options_MWS_WithFlavour.RestoreDefault()
+        Options_IncludeE.RestoreDefault()
 
 
         Options_Name_XMLDataBase.RestoreDefault()
@@ -474,7 +475,7 @@ Partial Public Class Options
             If LCase(Mid(File, File.Length - 3, 4)) = ".cfg" Then
                 ' The files are deleted for good, not moved to the Recycle Bin. Only error dialogs
                 ' are shown.
-                My.Computer.FileSystem.DeleteFile(File, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
+                My.Computer.FileSystem.DeleteFile(File)
             End If
 
         Next
