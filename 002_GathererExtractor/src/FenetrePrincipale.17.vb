@@ -97,7 +97,7 @@ Partial Public Class FenetrePrincipale
                         Catch ex6 As Exception
                            ' This request, unlike the other lookups, is not followed by the
                            ' Scryfall_delay pause.
-                           Dim URL_2_2 As String = "https://api.scryfall.com/cards/search?q=!%E2%80%9C" + MasterBaseDataSet.Tables("card").Rows(ii).Item("name") + "%E2%80%9D+set%3A" + LCase(Temp_Value_6(0)) + "+lang=en&unique=prints"
+                           Dim URL_2_2 As String = URL_scryfall_search + MasterBaseDataSet.Tables("card").Rows(ii).Item("name") + "%E2%80%9D+set%3A" + LCase(Temp_Value_6(0)) + "+lang=en&unique=prints"
                            Dim Temp_Value_20 As String = CodeSourceDirect(URL_2_2)
                            URL_Good_3 = Scan_link(Temp_Value_20, MasterBaseDataSet.Tables("card").Rows(ii).Item("name"), URL_scryfall_card)
                            Bmp_Final = CodeSourceSpecialPicture(URL_Good_3, "")
@@ -165,7 +165,7 @@ Partial Public Class FenetrePrincipale
                         Try
                            Bmp_Final_2 = CodeSourceSpecialPicture(URL_Good_3, "")
                         Catch ex6 As Exception
-                           Dim URL_2_2 As String = "https://api.scryfall.com/cards/search?q=!%E2%80%9C" + MasterBaseDataSet.Tables("card").Rows(ii).Item("name") + "%E2%80%9D+set%3A" + LCase(Temp_Value_6(0)) + "+lang=en&unique=prints"
+                           Dim URL_2_2 As String = URL_scryfall_search + MasterBaseDataSet.Tables("card").Rows(ii).Item("name") + "%E2%80%9D+set%3A" + LCase(Temp_Value_6(0)) + "+lang=en&unique=prints"
                            Dim Temp_Value_20 As String = CodeSourceDirect(URL_2_2)
                            URL_Good_3 = Scan_link(Temp_Value_20, MasterBaseDataSet.Tables("card").Rows(ii).Item("name"), URL_scryfall_card)
                            Bmp_Final_2 = CodeSourceSpecialPicture(URL_Good_3, "")
@@ -232,7 +232,7 @@ Partial Public Class FenetrePrincipale
                         Try
                            Bmp_Final = CodeSourceSpecialPicture(URL_Good_3, "")
                         Catch ex6 As Exception
-                           Dim URL_2_2 As String = "https://api.scryfall.com/cards/search?q=!%E2%80%9C" + MasterBaseDataSet.Tables("card").Rows(ii).Item("name") + "%E2%80%9D+set%3A" + LCase(Temp_Value_6(0)) + "+lang=en&unique=prints"
+                           Dim URL_2_2 As String = URL_scryfall_search + MasterBaseDataSet.Tables("card").Rows(ii).Item("name") + "%E2%80%9D+set%3A" + LCase(Temp_Value_6(0)) + "+lang=en&unique=prints"
                            Dim Temp_Value_20 As String = CodeSourceDirect(URL_2_2)
                            URL_Good_3 = Scan_link(Temp_Value_20, MasterBaseDataSet.Tables("card").Rows(ii).Item("name"), URL_scryfall_card)
                            Bmp_Final = CodeSourceSpecialPicture(URL_Good_3, "")

@@ -1274,7 +1274,7 @@ Partial Public Class FenetrePrincipale
                                                             ' printing. LogsForeign_prepare turns the card
                                                             ' objects into slots indexed like
                                                             ' LangueDispo_ToDownload.
-                                                            String_URL_Card_source_code_from_Scryfall_by_langue = "https://api.scryfall.com/cards/search?q=!%E2%80%9C" + card_tempRow("name") + "%E2%80%9D+set%3A" + Setcode_scryfall_main_set_expansion + "+lang%3Aany&unique=prints"
+                                                            String_URL_Card_source_code_from_Scryfall_by_langue = URL_scryfall_search + card_tempRow("name") + "%E2%80%9D+set%3A" + Setcode_scryfall_main_set_expansion + "+lang%3Aany&unique=prints"
 
                                                         End If
 
@@ -1340,7 +1340,7 @@ Partial Public Class FenetrePrincipale
 
                                                             If data_string_card = "!! NOT FOUND !!" Then
 
-                                                                search_string_api = "https://api.scryfall.com/cards/search?q=!%E2%80%9C" + card_tempRow("name") + "%E2%80%9D+set%3A" + LCase(card_id_gatherer) + "+lang=en&unique=prints"
+                                                                search_string_api = URL_scryfall_search + card_tempRow("name") + "%E2%80%9D+set%3A" + LCase(card_id_gatherer) + "+lang=en&unique=prints"
 
                                                                 Threading.Thread.Sleep(Scryfall_delay)
 
@@ -1369,7 +1369,7 @@ Partial Public Class FenetrePrincipale
                                                             set_code_official_entry = "con"
                                                         End If
 
-                                                        search_string_api = "https://api.scryfall.com/cards/search?q=!%E2%80%9C" + card_tempRow("name") + "%E2%80%9D+set%3A" + set_code_official_entry + "+lang%3Aany&unique=prints"
+                                                        search_string_api = URL_scryfall_search + card_tempRow("name") + "%E2%80%9D+set%3A" + set_code_official_entry + "+lang%3Aany&unique=prints"
 
                                                         result_Detail_Name = CodeSourceDirect(search_string_api)
 
@@ -1394,7 +1394,7 @@ Partial Public Class FenetrePrincipale
 
                                                 If data_string_card = "!! NOT FOUND !!" Then
 
-                                                    search_string_api = "https://api.scryfall.com/cards/search?q=!%E2%80%9C" + card_tempRow("name") + "%E2%80%9D+set%3A" + LCase(card_id_gatherer) + "+lang=en&unique=prints"
+                                                    search_string_api = URL_scryfall_search + card_tempRow("name") + "%E2%80%9D+set%3A" + LCase(card_id_gatherer) + "+lang=en&unique=prints"
 
                                                     System.Threading.Thread.Sleep(Scryfall_delay)
 
@@ -1415,7 +1415,7 @@ Partial Public Class FenetrePrincipale
                                                         set_code_official_entry = "con"
                                                     End If
 
-                                                    search_string_api = "https://api.scryfall.com/cards/search?q=!%E2%80%9C" + card_tempRow("name") + "%E2%80%9D+set%3A" + set_code_official_entry + "+lang%3Aany&unique=prints"
+                                                    search_string_api = URL_scryfall_search + card_tempRow("name") + "%E2%80%9D+set%3A" + set_code_official_entry + "+lang%3Aany&unique=prints"
 
                                                     result_Detail_Name = CodeSourceDirect(search_string_api)
 
@@ -1532,7 +1532,7 @@ Partial Public Class FenetrePrincipale
                                                     If Setcode_scryfall_main_set_expansion = "cfx" Then
                                                         Setcode_scryfall_main_set_expansion = "con"
                                                     End If
-                                                    String_URL_Card_source_code_from_Scryfall_by_langue = "https://api.scryfall.com/cards/search?q=!%E2%80%9C" + card_tempRow("name") + "%E2%80%9D+set%3A" + Setcode_scryfall_main_set_expansion + "+lang%3Aany&unique=prints"
+                                                    String_URL_Card_source_code_from_Scryfall_by_langue = URL_scryfall_search + card_tempRow("name") + "%E2%80%9D+set%3A" + Setcode_scryfall_main_set_expansion + "+lang%3Aany&unique=prints"
                                                 End If
 
                                                 String_URL_Card_Detail_Foreign = CodeSourceDirect(String_URL_Card_source_code_from_Scryfall_by_langue)

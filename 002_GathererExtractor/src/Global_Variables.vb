@@ -49,24 +49,39 @@ Public Module Global_Variables
     '************************************
     '**** Variables of URL load-Site ****
     '************************************
-    Public URL_gatherer As String = "http://gatherer.wizards.com"
-    Public URL_scryfall As String = "https://img.scryfall.com"
-    Public URL_scryfall_portal As String = "https://scryfall.com"
+    ''' <summary>
+    ''' The first line of data\settings\NAME.cfg, read like the other settings, or defaultUrl when
+    ''' there is none. SoftwareDirectory is declared above, so it is set when the fields below call
+    ''' this.
+    ''' </summary>
+    Private Function UrlSetting(name As String, defaultUrl As String) As String
+        Dim path As String = SoftwareDirectory & "\data\settings\" & name & ".cfg"
+        If IO.File.Exists(path) Then Return If(IO.File.ReadLines(path).FirstOrDefault(), defaultUrl)
+        Return defaultUrl
+    End Function
+    Public URL_gatherer As String = UrlSetting("URL_gatherer", "http://gatherer.wizards.com")
+    Public URL_scryfall As String = UrlSetting("URL_scryfall", "https://img.scryfall.com")
+    Public URL_scryfall_portal As String = UrlSetting("URL_scryfall_portal", "https://scryfall.com")
     ''' <summary>
     ''' Bracketed tokens such as [scryfall_setcode] and [card_number] are literal text here and must
     ''' be replaced before a request is sent. The query part is already percent-encoded.
     ''' </summary>
-    Public URL_scryfall_set As String = "https://api.scryfall.com/cards/search?order=set&q=%2B%2Be%3A[scryfall_setcode]"
-    Public URL_scryfall_card As String = "https://api.scryfall.com/cards/[scryfall_setcode]/[card_number]"
-    Public URL_scryfall_card_by_id As String = "https://api.scryfall.com/cards/multiverse/[card_id]"
-    Public URL_scryfall_scan As String = "https://img.scryfall.com/cards/large/en/[scryfall_setcode]/[card_number].jpg"
+    Public URL_scryfall_set As String = UrlSetting("URL_scryfall_set", "https://api.scryfall.com/cards/search?order=set&q=%2B%2Be%3A[scryfall_setcode]")
+    Public URL_scryfall_card As String = UrlSetting("URL_scryfall_card", "https://api.scryfall.com/cards/[scryfall_setcode]/[card_number]")
+    Public URL_scryfall_card_by_id As String = UrlSetting("URL_scryfall_card_by_id", "https://api.scryfall.com/cards/multiverse/[card_id]")
+    Public URL_scryfall_scan As String = UrlSetting("URL_scryfall_scan", "https://img.scryfall.com/cards/large/en/[scryfall_setcode]/[card_number].jpg")
+    ''' <summary>
+    ''' Start of the exact-name search: callers append the name, the closing quote, the set and the
+    ''' language terms.
+    ''' </summary>
+    Public URL_scryfall_search As String = UrlSetting("URL_scryfall_search", "https://api.scryfall.com/cards/search?q=!%E2%80%9C")
     ''' <summary>
     ''' This is the wait in milliseconds between calls: 1000 / 100 gives at most 10 calls per
     ''' second.
     ''' </summary>
     Public Scryfall_delay As Integer = 100 'La limite est de 10 appels par seconde
-    Public URL_mtgSalvationThread As String = "http://forum.example/showthread.php?t=100000"
-    Public URL_mediafire_archive As String = "http://downloads.example/archive"
+    Public URL_mtgSalvationThread As String = UrlSetting("URL_mtgSalvationThread", "http://forum.example/showthread.php?t=100000")
+    Public URL_mediafire_archive As String = UrlSetting("URL_mediafire_archive", "http://downloads.example/archive")
 
     ''' <summary>
     ''' The strings start as Nothing and the Boolean as False until assigned.

@@ -44,7 +44,8 @@ Partial Public Class Options
 
 #Region "Change visible panel"
     Private Sub DataGridView_Options_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridView_Options.SelectionChanged
-        Change_visible_panel(DataGridView_Options.CurrentCell.RowIndex)
+        ' Mono clears the current cell while the list is rebuilt on a second opening.
+        If DataGridView_Options.CurrentCell IsNot Nothing Then Change_visible_panel(DataGridView_Options.CurrentCell.RowIndex)
     End Sub
 
     ''' <summary>

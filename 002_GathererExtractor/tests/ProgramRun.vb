@@ -1,0 +1,102 @@
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Threading
+Imports Gatherer_Extractor
+
+''' <summary>
+''' Starts the program once for all tests as My.Application does: the default instance of
+''' FenetrePrincipale runs its message loop on a thread of its own, and the web stand-in
+''' (stubs/webhosts) answers for the sites on a free port of 127.0.0.1, which the address settings
+''' in data/settings point at. Tests act on the window through its own thread (OnUI) and wait for
+''' what it shows (WaitUntil).
+''' </summary>
+Public Class ProgramRun
+    Implements IDisposable
+
+    Public Shared ReadOnly Dir As String = Path.GetDirectoryName(GetType(FenetrePrincipale).Assembly.Location)
+    Public Shared Form As FenetrePrincipale
+    Public Shared Port As Integer
+    Private Shared Server As Process
+
+    Public Sub New()
+        If Form IsNot Nothing Then Exit Sub
+        Dim listener As New TcpListener(IPAddress.Loopback, 0)
+        listener.Start()
+        Port = CType(listener.LocalEndpoint, IPEndPoint).Port
+        listener.Stop()
+        Server = Process.Start(New ProcessStartInfo("bash", "-c ""exec mono webhosts.exe " & Port & " > webhosts.log 2>&1""") With {.UseShellExecute = False, .WorkingDirectory = Dir})
+        Process.Start(New ProcessStartInfo("bash", Path.Combine(Dir, "settings.sh") & " " & Port & " " & Dir) With {.UseShellExecute = False}).WaitForExit()
+        File.Delete(Path.Combine(Dir, "data", "~temp_BDD.csv"))
+        WaitFor(Function() Fetch("http://127.0.0.1:" & Port & "/scryfall") IsNot Nothing, 20)
+        Dim ui As New Thread(Sub()
+                                 Dim main = Gatherer_Extractor.My.MyProject.Forms.FenetrePrincipale
+                                 AddHandler main.Shown, Sub() Form = main
+                                 Application.Run(main)
+                             End Sub)
+        ui.SetApartmentState(ApartmentState.STA)
+        ui.IsBackground = True
+        ui.Start()
+        WaitFor(Function() Form IsNot Nothing, 60)
+    End Sub
+
+    Public Shared Function Fetch(url As String) As String
+        Try
+            Using client As New WebClient With {.Encoding = Text.Encoding.UTF8}
+                Return client.DownloadString(url)
+            End Using
+        Catch ex As WebException
+            Return Nothing
+        End Try
+    End Function
+
+    ''' <summary>Runs code on the window's thread and returns its result.</summary>
+    Public Shared Function OnUI(Of T)(f As Func(Of T)) As T
+        Return CType(Form.Invoke(f), T)
+    End Function
+
+    Public Shared Sub OnUI(a As Action)
+        Form.Invoke(a)
+    End Sub
+
+    ''' <summary>Clicks a menu item or button on the window's thread without waiting for what it starts.</summary>
+    Public Shared Sub Click(item As ToolStripItem)
+        Form.BeginInvoke(New Action(AddressOf item.PerformClick))
+    End Sub
+
+    Public Shared Sub WaitUntil(cond As Func(Of Boolean), Optional seconds As Integer = 120)
+        WaitFor(Function() OnUI(cond), seconds)
+    End Sub
+
+    Private Shared Sub WaitFor(cond As Func(Of Boolean), seconds As Integer)
+        Dim limit = DateTime.Now.AddSeconds(seconds)
+        Do Until cond()
+            If DateTime.Now > limit Then Throw New TimeoutException("the program did not get there in " & seconds & " s")
+            Thread.Sleep(100)
+        Loop
+    End Sub
+
+    ''' <summary>Answers the message box the program shows (found among the open forms) with the given button.</summary>
+    Public Shared Function AnswerMessageBox(result As DialogResult) As String
+        Dim text As String = Nothing
+        WaitFor(Function() OnUI(Function()
+                                    For Each f As Form In Application.OpenForms
+                                        If f.GetType().Name.Contains("MessageBox") Then
+                                            text = String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text))
+                                            f.DialogResult = result
+                                            Return True
+                                        End If
+                                    Next
+                                    Return False
+                                End Function), 60)
+        Return text
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Server IsNot Nothing AndAlso Not Server.HasExited Then Server.Kill()
+    End Sub
+End Class
+
+<CollectionDefinition("program")>
+Public Class ProgramCollection
+    Implements ICollectionFixture(Of ProgramRun)
+End Class
