@@ -39,6 +39,23 @@ Public Class ProgramRun
         WaitFor(Function() Form IsNot Nothing, 60)
     End Sub
 
+    ''' <summary>Connect from the toolbar, once: the set grid is filled and the File menu on.</summary>
+    Public Shared Sub Connect()
+        If OnUI(Function() Form.MasterBaseDataSet.Tables("set").Rows.Count) > 0 Then Exit Sub
+        WaitUntil(Function() Form.MenuStrip_FenetrePrincipale.Enabled)
+        Click(Form.ToolStripButton_Connect)
+        WaitUntil(Function() Form.FichierToolStripMenuItem.Enabled AndAlso Not Form.BGW_Connect.IsBusy)
+    End Sub
+
+    ''' <summary>Selects every set and runs a task from the Actions menu until the worker ends.</summary>
+    Public Shared Sub RunTask(item As ToolStripItem)
+        Connect()
+        Click(Form.SelectAllToolStripMenuItem)
+        Click(item)
+        WaitUntil(Function() Form.BWkMAJ.IsBusy)
+        WaitUntil(Function() Not Form.BWkMAJ.IsBusy AndAlso Form.MenuStrip_FenetrePrincipale.Enabled, 600)
+    End Sub
+
     Public Shared Function Fetch(url As String) As String
         Try
             Using client As New WebClient With {.Encoding = Text.Encoding.UTF8}

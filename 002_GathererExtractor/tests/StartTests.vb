@@ -12,7 +12,5 @@ Public Class StartTests
         Assert.StartsWith("Cards", ProgramRun.OnUI(Function() f.Lbl_GroupBox_Base.Text))
         Assert.Contains("name_gatherer", ProgramRun.OnUI(Function() f.MasterBaseDataSet.Tables("set").Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName).ToArray()))
         Assert.Contains("flavor_FR", ProgramRun.OnUI(Function() f.MasterBaseDataSet.Tables("card").Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName).ToArray()))
-        ' File menu stays off until Connect has loaded sets.
-        Assert.False(ProgramRun.OnUI(Function() f.FichierToolStripMenuItem.Enabled))
     End Sub
 End Class
