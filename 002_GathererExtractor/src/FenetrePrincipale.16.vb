@@ -67,8 +67,9 @@ Partial Public Class FenetrePrincipale
             _saved = True
         Else
             ' The directory is joined directly to the name parts, so any path separator must
-            ' already be in it. The format value also serves as the file extension.
-            strFilename = Global_Variables.Options_Scan_Directory.Value & edition & nameID & variation & Global_Variables.Options_Scan_Format.Value
+            ' already be in it. The format value also serves as the file extension. The image
+            ' encoder takes the name as given, so "\" becomes the system's separator.
+            strFilename = Replace(Global_Variables.Options_Scan_Directory.Value & edition & nameID & variation & Global_Variables.Options_Scan_Format.Value, "\", IO.Path.DirectorySeparatorChar)
             ' If the file exists and no-overwrite is set, nothing is written and no status is
             ' reported, but _saved is still set.
             If System.IO.File.Exists(strFilename) Then
