@@ -10,7 +10,7 @@ Module Global_Functions
     Public Sub RunUrl(ByVal sUrl As String)
         Dim proc = New Process
         ' Mono cannot shell-execute a URL: on Unix the desktop's opener gets it.
-        If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start(New ProcessStartInfo("xdg-open", sUrl) With {.UseShellExecute = False}) Else Process.Start(sUrl, String.Empty)
+        If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start(New ProcessStartInfo("xdg-open", """" & sUrl & """") With {.UseShellExecute = False}) Else Process.Start(sUrl, String.Empty)
         proc.Dispose()
     End Sub
 
