@@ -39,7 +39,7 @@ Public Class LegalityCaption
             .BackgroundColor = Global_Variables.DefaultControlBackColor
             .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
             .MultiSelect = False
-            .RowTemplate.Height = 17
+            .RowTemplate.Height = 18
             .BackgroundColor = Global_Variables.DefaultControlBackColor
             .GridColor = Global_Variables.DefaultControlBackColor
             .AutoGenerateColumns = False

@@ -392,8 +392,9 @@ Public Class WhatsNew
         ' The fragment is wrapped in one outer RTF group, so its braces must balance. The only
         ' header here is \rtf1 with the \ansi character set, with no font or colour table.
         ' Assigning Rtf replaces any previous content, so reloading the form does not append a
-        ' second copy.
-        RTBNew.Rtf = "{\rtf1\ansi " & string2add & "}"
+        ' second copy. The dash, which an RTF reader may not take as a raw character (Mono shows
+        ' "?"), goes in as the \emdash control word.
+        RTBNew.Rtf = "{\rtf1\ansi " & string2add.Replace(Chr(151), "\emdash ") & "}"
 
         LabelVersion.Select()
 
