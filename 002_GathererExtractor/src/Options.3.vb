@@ -70,7 +70,7 @@ Partial Public Class Options
         If n > -1 Then
             Try
                 ' The resource name is "lang_" plus the abbreviation, e.g. "FR" gives "lang_FR".
-                PictureBox_lang.Image = My.Resources.ResourceManager.GetObject("lang_" & SoftwareLangueDispo_Abr(n))
+                PictureBox_lang.Image = If(My.Resources.ResourceManager.GetObject("lang_" & SoftwareLangueDispo_Abr(n)), My.Resources.lang_UNKNOWN)
             Catch ex As Exception
                 PictureBox_lang.Image = My.Resources.lang_UNKNOWN
             End Try

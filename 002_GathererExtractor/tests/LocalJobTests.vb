@@ -1,0 +1,370 @@
+Imports System.ComponentModel
+Imports System.Reflection
+Imports System.Drawing
+Imports Gatherer_Extractor
+
+''' <summary>Dialogs opened from the main window, and the data folder put back after a test.</summary>
+Module LocalJobs
+    Public ReadOnly DataDir As String = Path.Combine(ProgramRun.Dir, "data")
+
+    ''' <summary>Clicks the item that opens a modal dialog and returns the dialog once shown.</summary>
+    Public Function Open(Of T As Form)(item As ToolStripItem) As T
+        ProgramRun.Click(item)
+        Return Shown(Of T)()
+    End Function
+
+    Public Function Shown(Of T As Form)() As T
+        Dim f As T = Nothing
+        ProgramRun.WaitUntil(Function()
+                                 f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
+                                 Return f IsNot Nothing
+                             End Function, 30)
+        Return f
+    End Function
+
+    ''' <summary>Presses a dialog button without waiting for what it starts (a message box, a nested dialog).</summary>
+    Public Sub Press(b As Button)
+        ProgramRun.Form.BeginInvoke(New Action(AddressOf b.PerformClick))
+    End Sub
+
+    Public Sub Press(item As ToolStripItem)
+        ProgramRun.Click(item)
+    End Sub
+
+    ''' <summary>Raises a protected On... event method of a control as the user's mouse would.</summary>
+    Public Sub Raise(target As Object, method As String, args As EventArgs)
+        ProgramRun.OnUI(Sub() target.GetType().GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {args}))
+    End Sub
+
+    Public Sub Closed(f As Form)
+        ProgramRun.WaitUntil(Function() Not f.Visible, 60)
+    End Sub
+
+    ''' <summary>Every file under data (the autosave left out), to be put back with Restore.</summary>
+    Public Function Snapshot() As Dictionary(Of String, Byte())
+        Return Files().ToDictionary(Function(p) p, Function(p) File.ReadAllBytes(p))
+    End Function
+
+    Public Sub Restore(saved As Dictionary(Of String, Byte()))
+        For Each p In Files().Where(Function(x) Not saved.ContainsKey(x))
+            File.Delete(p)
+        Next
+        For Each kv In saved
+            File.WriteAllBytes(kv.Key, kv.Value)
+        Next
+    End Sub
+
+    Private Function Files() As String()
+        Return Directory.GetFiles(DataDir, "*", SearchOption.AllDirectories).Where(Function(p) Not p.EndsWith("~temp_BDD.csv")).ToArray()
+    End Function
+
+    Public Function Setting(name As String) As String
+        Dim p = Path.Combine(DataDir, "settings", name & ".cfg")
+        Return If(File.Exists(p), File.ReadAllLines(p)(0), Nothing)
+    End Function
+
+    Public Function Sets() As DataRow()
+        Return ProgramRun.OnUI(Function() ProgramRun.Form.MasterBaseDataSet.Tables("set").Rows.Cast(Of DataRow).ToArray())
+    End Function
+
+    Public Function Cards() As DataRow()
+        Return ProgramRun.OnUI(Function() ProgramRun.Form.MasterBaseDataSet.Tables("card").Rows.Cast(Of DataRow).ToArray())
+    End Function
+
+    ''' <summary>Full card data of every set, loaded again when a test before removed cards.</summary>
+    Public Sub HaveCards()
+        If Cards().Length = 0 OrElse Not Sets().Where(Function(s) s("name_gatherer") <> "Ember Tides Tokens").All(Function(s) s("fully_handled")) Then
+            ProgramRun.RunTask(ProgramRun.Form.DownloadAllToolStripMenuItem)
+        End If
+    End Sub
+
+    ''' <summary>Runs an Actions-menu task that asks OK/Cancel first, as the user opens the menu and answers OK.</summary>
+    Public Sub RunAskingTask(item As ToolStripMenuItem)
+        Dim f = ProgramRun.Form
+        ProgramRun.OnUI(Sub()
+                            f.ActionsToolStripMenuItem.ShowDropDown()
+                            f.ActionsToolStripMenuItem.HideDropDown()
+                        End Sub)
+        Assert.True(ProgramRun.OnUI(Function() item.Enabled))
+        Dim ended = False
+        Dim count As RunWorkerCompletedEventHandler = Sub(s, e) ended = True
+        ProgramRun.OnUI(Sub() AddHandler f.BWkMAJ.RunWorkerCompleted, count)
+        ProgramRun.Click(item)
+        ProgramRun.AnswerMessageBox(DialogResult.OK)
+        ProgramRun.WaitUntil(Function() ended AndAlso f.MenuStrip_FenetrePrincipale.Enabled, 300)
+        ProgramRun.OnUI(Sub() RemoveHandler f.BWkMAJ.RunWorkerCompleted, count)
+    End Sub
+End Module
+
+<Collection("program")>
+Public Class LocalJobTests
+    Public Sub New(run As ProgramRun)
+    End Sub
+
+    Private ReadOnly f As FenetrePrincipale = ProgramRun.Form
+
+    <Fact>
+    Public Sub OptionsShowsEveryPageAndOkWritesAndAppliesTheSettings()
+        ProgramRun.Connect()
+        Dim saved = Snapshot()
+        Try
+            Dim o = Open(Of Options)(f.OptionsToolStripMenuItem)
+            Dim pages = ProgramRun.OnUI(Function()
+                                            Dim shown As New List(Of String)
+                                            For r = 0 To o.DataGridView_Options.RowCount - 1
+                                                o.DataGridView_Options.CurrentCell = o.DataGridView_Options(2, r)
+                                                shown.Add(String.Join(",", o.Controls.OfType(Of GroupBox).Where(Function(p) p.Name.StartsWith("panel_") AndAlso p.Visible).Select(Function(p) p.Name)))
+                                            Next
+                                            o.RadioButton_Official.Checked = True
+                                            Return shown
+                                        End Function)
+            Assert.Equal({"panel_general", "panel_database", "panel_packaging", "panel_scans", "panel_export", "panel_legality"}, pages)
+            Press(o.Button_OK)
+            Closed(o)
+            Assert.Equal("True", Setting("SetCodeDispOfficial"))
+            For Each name In {"settings/SQL_export_sets.cfg", "settings/SQL_export_cards2.cfg", "settings/XML_export_sets.cfg", "settings/XML_export_cards2.cfg", "settings/excel_export_cards2.cfg", "Card_SplitReplacement.cfg", "BoosterPacks.cfg"}
+                Assert.True(File.Exists(Path.Combine(DataDir, name)), name)
+            Next
+            Assert.Contains("<![CDATA[Azure Dawn]]>", File.ReadAllText(Path.Combine(DataDir, "formats", "name", "open.xml")))
+            Assert.True(ProgramRun.OnUI(Function() f.DataGridView_Editions.Columns("code_official").Visible AndAlso Not f.DataGridView_Editions.Columns("code").Visible))
+        Finally
+            ProgramRun.OnUI(Sub()
+                                Options_SetCodeDispOfficial.Value = False
+                                Gatherer_Extractor.My.MyProject.Forms.Options.Update_BDD_Setcode()
+                            End Sub)
+            Restore(saved)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RestoreDefaultsAsksThenPutsBackTheOptionsAndDeletesTheSettingsFiles()
+        Dim saved = Snapshot()
+        Try
+            ProgramRun.OnUI(Sub()
+                                Options_IncludeE.Value = True
+                                Options_CSVSeparator.Value = ";"
+                            End Sub)
+            Dim o = Open(Of Options)(f.OptionsToolStripMenuItem)
+            Press(o.Button_RestoreDefault)
+            ProgramRun.AnswerMessageBox(DialogResult.No)
+            Assert.True(ProgramRun.OnUI(Function() o.Visible AndAlso Options_IncludeE.Value))
+            Press(o.Button_RestoreDefault)
+            ProgramRun.AnswerMessageBox(DialogResult.Yes)
+            Closed(o)
+            Assert.False(Options_IncludeE.Value)
+            Assert.Equal("||", Options_CSVSeparator.Value)
+            Assert.Empty(Directory.GetFiles(Path.Combine(DataDir, "settings"), "*.cfg"))
+        Finally
+            Restore(saved)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub OptionsLanguageMenuTicksADownloadLanguageAndQuitWritesTheChoice()
+        Dim saved = Snapshot()
+        Dim o = Open(Of Options)(f.OptionsToolStripMenuItem)
+        Try
+            Dim items = ProgramRun.OnUI(Function()
+                                            o.ToolStripSplitButtonLangue.ShowDropDown()
+                                            Return o.ToolStripSplitButtonLangue.DropDownItems.Cast(Of ToolStripItem).ToArray()
+                                        End Function)
+            Dim french = items.First(Function(i) "FR".Equals(i.Tag))
+            Dim quit = items.First(Function(i) "quit".Equals(i.Tag))
+            Dim down = New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)
+            Raise(french, "OnMouseDown", down)
+            Assert.True(ProgramRun.OnUI(Function() DirectCast(french, ToolStripMenuItem).Checked))
+            Raise(quit, "OnMouseDown", down)
+            Assert.Contains("FR//True", File.ReadAllLines(Path.Combine(DataDir, "settings", "LanguageToDownload.cfg")))
+            Assert.True(LangueDispo_ToDownload(Array.IndexOf(LangueDispo_Abr, "FR")))
+            Raise(french, "OnMouseDown", down)
+            Raise(quit, "OnMouseDown", down)
+            Assert.False(LangueDispo_ToDownload(Array.IndexOf(LangueDispo_Abr, "FR")))
+        Finally
+            ProgramRun.OnUI(Sub()
+                                o.ToolStripSplitButtonLangue.HideDropDown()
+                                o.Close()
+                            End Sub)
+            Restore(saved)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ChosenSoftwareLanguageShowsItsFlagAndOkReloadsTheTexts()
+        Dim saved = Snapshot()
+        Dim lines = File.ReadAllLines(Path.Combine(DataDir, "language", "EN.lang"))
+        Dim fileLine = Array.IndexOf(lines, "File")
+        lines(0) = "Testish//TT"
+        lines(fileLine) = "Fyle"
+        File.WriteAllLines(Path.Combine(DataDir, "language", "TT.lang"), lines)
+        Try
+            ProgramRun.OnUI(Sub() Load_LT())
+            Dim o = Open(Of Options)(f.OptionsToolStripMenuItem)
+            Dim flag = Function() ProgramRun.OnUI(Function() CType(o.PictureBox_lang.Image, Bitmap).GetPixel(8, 6))
+            Assert.Equal("English", ProgramRun.OnUI(Function() o.ComboBox_LangLogiciel.SelectedItem))
+            Assert.Equal(Gatherer_Extractor.My.Resources.lang_EN.GetPixel(8, 6), flag())
+            ProgramRun.OnUI(Sub() o.ComboBox_LangLogiciel.SelectedItem = "Testish")
+            Assert.Equal(Gatherer_Extractor.My.Resources.lang_UNKNOWN.GetPixel(8, 6), flag())
+            Press(o.Button_OK)
+            Closed(o)
+            Assert.Equal("Fyle", ProgramRun.OnUI(Function() f.FichierToolStripMenuItem.Text))
+            Assert.Equal("TT", Setting("SoftwareChosenAbrLanguage"))
+        Finally
+            Restore(saved)
+            File.Delete(Path.Combine(DataDir, "language", "TT.lang"))
+            ProgramRun.OnUI(Sub() Load_LT())
+        End Try
+        Assert.Equal("File", ProgramRun.OnUI(Function() f.FichierToolStripMenuItem.Text))
+    End Sub
+
+    <Fact>
+    Public Sub SetGridClicksAndSelectMenusSetTheFlagsAndTheRowColours()
+        ProgramRun.Connect()
+        Dim stubSets = {"Azure Dawn", "Ember Tides", "Promo Sparks"}
+        Dim chosen = Function() Sets().Where(Function(s) s("selected") AndAlso stubSets.Contains(s("name_gatherer"))).Select(Function(s) CStr(s("name_gatherer"))).OrderBy(Function(n) n).ToArray()
+        Dim ember = Sets().First(Function(s) s("name_gatherer") = "Ember Tides")
+        Dim promo = Sets().First(Function(s) s("name_gatherer") = "Promo Sparks")
+        Dim handled = Sets().Select(Function(s) s("fully_handled")).ToArray()
+        Try
+            ProgramRun.OnUI(Sub()
+                                For Each s In Sets()
+                                    s("fully_handled") = s Is ember
+                                Next
+                                promo("fully_info") = False
+                            End Sub)
+            ProgramRun.Click(f.SelectNoneToolStripMenuItem)
+            Assert.Empty(chosen())
+            ProgramRun.Click(f.SelectPromotionalToolStripMenuItem)
+            Assert.Equal({"Promo Sparks"}, chosen())
+            ProgramRun.Click(f.SelectNotPromotionalToolStripMenuItem)
+            Assert.Equal({"Azure Dawn", "Ember Tides"}, chosen())
+            ProgramRun.Click(f.SelectDownloadedToolStripMenuItem)
+            Assert.Equal({"Ember Tides"}, chosen())
+            ProgramRun.Click(f.SelectNotDownloadedToolStripMenuItem)
+            Assert.Equal({"Azure Dawn", "Promo Sparks"}, chosen())
+            ProgramRun.Click(f.SelectAllToolStripMenuItem)
+            Assert.Equal(stubSets, chosen())
+
+            Dim g = f.DataGridView_Editions
+            Dim row = ProgramRun.OnUI(Function() g.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("name_gatherer").Value = "Azure Dawn").Index)
+            Dim nameCol = ProgramRun.OnUI(Function() g.Columns("name").Index)
+            Dim tickCol = ProgramRun.OnUI(Function() g.Columns("selected").Index)
+            Dim mouse = New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)
+            Raise(g, "OnCellMouseDown", New DataGridViewCellMouseEventArgs(nameCol, row, 5, 5, mouse))
+            Raise(g, "OnCellMouseUp", New DataGridViewCellMouseEventArgs(nameCol, row, 5, 5, mouse))
+            Assert.DoesNotContain("Azure Dawn", chosen())
+            Raise(g, "OnCellMouseDown", New DataGridViewCellMouseEventArgs(tickCol, row, 5, 5, mouse))
+            Raise(g, "OnCellMouseUp", New DataGridViewCellMouseEventArgs(tickCol, row, 5, 5, mouse))
+            Assert.Contains("Azure Dawn", chosen())
+            Assert.StartsWith("Sets (" & Sets().Length & " ", ProgramRun.OnUI(Function() f.GroupBox_Sets.Text))
+
+            Dim colours = ProgramRun.OnUI(Function()
+                                              g.Refresh()
+                                              Return g.Rows.Cast(Of DataGridViewRow).ToDictionary(Function(r) CStr(r.Cells("name_gatherer").Value), Function(r) r.DefaultCellStyle.BackColor.ToArgb())
+                                          End Function)
+            Assert.Equal(LightVert.ToArgb(), colours("Ember Tides"))
+            Assert.Equal(LightRouge.ToArgb(), colours("Promo Sparks"))
+            Assert.Equal(DefaultControlWindowColor.ToArgb(), colours("Azure Dawn"))
+        Finally
+            ProgramRun.OnUI(Sub()
+                                For i = 0 To handled.Length - 1
+                                    Sets()(i)("fully_handled") = handled(i)
+                                Next
+                                promo("fully_info") = True
+                            End Sub)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RemoveSetThenRemoveAllTakeTheCardsAwayAndUnmarkTheSets()
+        HaveCards()
+        ProgramRun.OnUI(Sub()
+                            f.ToolStripSplitButton_Delete.ShowDropDown()
+                            f.ToolStripSplitButton_Delete.HideDropDown()
+                        End Sub)
+        Dim d = Open(Of SetToDelete)(f.ToolStripButton_Remove_Set)
+        ProgramRun.OnUI(Sub() d.ListBox_Ed.SelectedItem = "[EMT] Ember Tides")
+        Press(d.Button_OK)
+        Closed(d)
+        Assert.DoesNotContain(Cards(), Function(c) c("set") = "Ember Tides")
+        Assert.Contains(Cards(), Function(c) c("set") = "Azure Dawn")
+        Assert.False(Sets().First(Function(s) s("name_gatherer") = "Ember Tides")("fully_handled"))
+        Assert.True(Sets().First(Function(s) s("name_gatherer") = "Azure Dawn")("fully_handled"))
+
+        ProgramRun.Click(f.ToolStripButton_Remove_All)
+        Assert.Empty(Cards())
+        Assert.DoesNotContain(Sets(), Function(s) s("fully_handled"))
+    End Sub
+
+    <Fact>
+    Public Sub CardGridFiltersSortsAndPreviewsTheSelectedCardScan()
+        HaveCards()
+        Dim view = Function() ProgramRun.OnUI(Function() f.MasterBaseDataSet.Tables("card").DefaultView)
+        Dim g = f.DataGrid_Base
+        ProgramRun.OnUI(Sub() f.ToolStripComboBox_Filter.SelectedIndex = 1)
+        Assert.Equal(0, ProgramRun.OnUI(Function() g.RowCount))
+        ProgramRun.OnUI(Sub() f.ToolStripComboBox_Filter.SelectedIndex = 0)
+        Assert.Equal(Cards().Length, ProgramRun.OnUI(Function() g.RowCount))
+
+        Dim numberCol = ProgramRun.OnUI(Function() g.Columns("number").Index)
+        Dim header = New DataGridViewCellMouseEventArgs(numberCol, -1, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+        Raise(g, "OnColumnHeaderMouseClick", header)
+        Assert.Equal("number_int ASC", view().Sort)
+        Raise(g, "OnColumnHeaderMouseClick", header)
+        Assert.Equal("number_int DESC", view().Sort)
+        ProgramRun.Click(f.ToolStripButton_RestoreSorting)
+        Assert.Equal("set ASC, name ASC, variation ASC", view().Sort)
+
+        Dim pick = Function(name As String) ProgramRun.OnUI(Function()
+                                                                   Dim r = g.Rows.Cast(Of DataGridViewRow).First(Function(x) x.Cells("name").Value = name)
+                                                                   g.CurrentCell = g("name", r.Index)
+                                                                   Return If(f.PictureBoxCarte.Visible, f.PictureBoxCarte.Image.Size, Size.Empty)
+                                                               End Function)
+        Assert.Equal(Gatherer_Extractor.My.Resources.scan_not_found.Size, pick("Ashen Pact"))
+        Dim adept = Cards().First(Function(c) c("name") = "Tidecaller Adept")
+        Dim scan = (Options_Scan_Directory.Value & ProgramRun.OnUI(Function() GetEditionDir(adept, False)) & "Tidecaller Adept" & Options_Scan_Format.Value).Replace("\", "/")
+        Directory.CreateDirectory(Path.GetDirectoryName(scan))
+        Using b As New Bitmap(12, 17)
+            b.Save(scan, Drawing.Imaging.ImageFormat.Jpeg)
+        End Using
+        Try
+            Assert.Equal(New Size(12, 17), pick("Tidecaller Adept"))
+        Finally
+            File.Delete(scan)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LegalityTaskMarksEveryPrintingFromTheFormatFile()
+        HaveCards()
+        Assert.True(ProgramRun.OnUI(Function() f.ToolStripButton_GetLegality.Enabled))
+        RunAskingTask(f.GetLegalityToolStripMenuItem)
+        Dim legality = Function(name As String) Cards().Where(Function(c) c("name") = name).Select(Function(c) CStr(c("legality_open"))).Distinct().Single()
+        Assert.Equal("b", legality("Fireforge Drake"))
+        Assert.Equal("r", legality("Tidecaller Adept"))
+        Assert.Equal("g", legality("Vessa, Storm Oracle"))
+        Assert.Equal("v", legality("Cinder Whelp"))
+        Assert.Equal("v", legality("Glimmer Sprite"))
+    End Sub
+
+    <Fact>
+    Public Sub OriginalPrintingsTaskMarksTheEarliestSetAndCountsPrintings()
+        HaveCards()
+        RunAskingTask(f.GetReprintOriginalToolStripMenuItem)
+        Dim whelps = Cards().Where(Function(c) c("name") = "Cinder Whelp").ToArray()
+        Assert.Equal(2, whelps.Length)
+        Assert.All(whelps, Sub(c) Assert.Equal("2", CStr(c("print_number"))))
+        Assert.True(whelps.Single(Function(c) c("set") = "Ember Tides")("is_original"))
+        Assert.False(whelps.Single(Function(c) c("set") = "Promo Sparks")("is_original"))
+    End Sub
+
+    <Fact>
+    Public Sub HarmonizeTaskCopiesTheRulesDataOfTheBasePrinting()
+        HaveCards()
+        Dim promo = Cards().First(Function(c) c("name") = "Cinder Whelp" AndAlso c("set") = "Promo Sparks")
+        Dim base = Cards().First(Function(c) c("name") = "Cinder Whelp" AndAlso c("set") = "Ember Tides")
+        ProgramRun.OnUI(Sub() promo("ability") = "altered")
+        RunAskingTask(f.HarmonizeBDDToolStripMenuItem)
+        Assert.Equal(base("ability"), promo("ability"))
+        Assert.Equal(base("ruling"), promo("ruling"))
+    End Sub
+End Class
