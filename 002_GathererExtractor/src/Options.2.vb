@@ -1605,8 +1605,6 @@ Partial Public Class Options
         ' The default grid gets its own copy of the table filtered to 'Default'. Its view
         ' therefore leaves the filter on the shared table below untouched.
         View.DefaultView.RowFilter = "set_name = 'Default'"
-        ' Mono drops the columns made for the previous copy and makes none while this is False.
-        DataGrid_Default.AutoGenerateColumns = True
         DataGrid_Default.DataSource = View
         ' The exceptions grid shows the shared table's DefaultView, which holds every row whose
         ' set_name is not 'Default', sorted by set name. Both filters compare the exact text

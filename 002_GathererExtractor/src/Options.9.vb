@@ -297,7 +297,7 @@ Partial Public Class Options
             .BackgroundColor = DefaultControlWindowColor
             .GridColor = DefaultGridColor
             .AlternatingRowsDefaultCellStyle.BackColor = DefaultAlternativeRowColor
-            .AutoGenerateColumns = False
+            ' Left True: Mono drops the bound columns when the table is reset or the grid rebound, and makes none while False.
 
             ' format general dfv cell
             With .DefaultCellStyle

@@ -367,4 +367,221 @@ Public Class LocalJobTests
         Assert.Equal(base("ability"), promo("ability"))
         Assert.Equal(base("ruling"), promo("ruling"))
     End Sub
+
+    <Fact>
+    Public Sub OptionsEntriesFormatsExceptionsLegendAndPreviewsAnswerTheirButtons()
+        ProgramRun.Connect()
+        Dim o = Open(Of Options)(f.OptionsToolStripMenuItem)
+        Try
+            Dim page = Sub(name As String) ProgramRun.OnUI(Sub() o.DataGridView_Options.CurrentCell = o.DataGridView_Options(2, o.DataGridView_Options.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("linked_panel").Value = name).Index))
+            Dim entry = Sub(text As String)
+                            Dim d = Shown(Of SaisieNewEntry)()
+                            ProgramRun.OnUI(Sub() d.TextBox_Entree.Text = text)
+                            Press(d.Button_OK)
+                            Closed(d)
+                        End Sub
+            page("panel_legality")
+            ProgramRun.OnUI(Sub() o.ComboBox_availableformat.SelectedItem = "Open")
+            Assert.Equal("OPN", ProgramRun.OnUI(Function() o.LabelCode.Text))
+            Assert.Equal(2, ProgramRun.OnUI(Function() o.DataGrid_banned.RowCount))
+            Press(o.ToolStripButton_banned_Add)
+            entry("Card One; Card Two")
+            ProgramRun.WaitUntil(Function() o.DataGrid_banned.RowCount = 4, 10)
+            ProgramRun.OnUI(Sub() o.DataGrid_banned.CurrentCell = o.DataGrid_banned(0, o.DataGrid_banned.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells(0).Value = "Card One").Index))
+            Press(o.ToolStripButton_banned_Delete)
+            Assert.Equal({"Ashen Pact", "Card Two", "Fireforge Drake"}, ProgramRun.OnUI(Function() o.DataGrid_banned.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)).ToArray()))
+            Assert.StartsWith("Vessa", ProgramRun.OnUI(Function() CStr(o.DataGrid_RestrictedOrGeneral(0, 1).Value)))
+            Press(o.ToolStripButton_sets_Add)
+            entry("No Such Set")
+            ProgramRun.AnswerMessageBox(DialogResult.OK)
+            Assert.Equal(3, ProgramRun.OnUI(Function() o.DataGrid_SetsInFormat.RowCount))
+
+            ProgramRun.Form.BeginInvoke(New Action(Sub() o.Button_Legend.GetType().GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(o.Button_Legend, {EventArgs.Empty})))
+            Dim legend = Shown(Of LegalityCaption)()
+            Assert.Equal({"v", "c", "u", "r", "g", "b"}, ProgramRun.OnUI(Function() legend.DataGrid_Legality.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("legality").Value)).ToArray()))
+            ProgramRun.OnUI(Sub() legend.Close())
+
+            page("panel_database")
+            ProgramRun.OnUI(Sub() o.TabControl_Special.SelectedTab = o.TabPage_Split)
+            Press(o.ToolStripButton_Spe_ADD)
+            entry("Fire // Ice")
+            ProgramRun.WaitUntil(Function() Card_SplitReplacement.Rows.Cast(Of DataRow).Any(Function(r) r("name_front") = "Fire" AndAlso r("name_back") = "Ice"), 10)
+            ProgramRun.OnUI(Sub() o.DataGridViewSplit.CurrentCell = o.DataGridViewSplit(0, o.DataGridViewSplit.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells(0).Value = "Fire").Index))
+            Press(o.ToolStripButton_Spe_DEL)
+            ProgramRun.WaitUntil(Function() Not Card_SplitReplacement.Rows.Cast(Of DataRow).Any(Function(r) r("name_front") = "Fire"), 10)
+
+            page("panel_packaging")
+            ProgramRun.OnUI(Sub() o.ComboBox_ExceptionSet.SelectedItem = "Ember Tides")
+            Press(o.Button_AddException)
+            Assert.Equal({"Ember Tides"}, ProgramRun.OnUI(Function() o.DataGrid_Exceptions.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("set_name").Value)).ToArray()))
+            Assert.DoesNotContain("Ember Tides", ProgramRun.OnUI(Function() o.ComboBox_ExceptionSet.Items.Cast(Of String).ToArray()))
+            ProgramRun.OnUI(Sub() o.DataGrid_Exceptions.CurrentCell = o.DataGrid_Exceptions("set_name_user", 0))
+            Press(o.Button_RemoveException)
+            Assert.Equal(0, ProgramRun.OnUI(Function() o.DataGrid_Exceptions.RowCount))
+
+            page("panel_scans")
+            ProgramRun.OnUI(Sub()
+                                o.ComboBox_Extension.SelectedItem = ".png"
+                                o.TrackBar_ScanQuality.Value = 40
+                                o.TrackBar_ScanBrightness.Value = -20
+                                o.ComboBox_ScanType.SelectedItem = "Art cropped"
+                            End Sub)
+            Assert.EndsWith("(png): 8 bits", ProgramRun.OnUI(Function() o.GroupBox_ScanQuality.Text))
+            Assert.EndsWith(": -20", ProgramRun.OnUI(Function() o.GroupBox_ScanBrightness.Text))
+            Assert.Equal(New Size(86, 63), ProgramRun.OnUI(Function() o.PictureBoxTestScan.Size))
+        Finally
+            ProgramRun.OnUI(Sub() o.Close())
+        End Try
+        Assert.Equal(95, Options_Scan_Quality.Value)
+        Assert.Equal(2, FormatDataSet(0).Tables("banned_card").Rows.Cast(Of DataRow).Count(Function(r) Not String.IsNullOrEmpty(r("banned_card_Text").ToString())))
+    End Sub
+
+    <Fact>
+    Public Sub EditionDialogFillsAMissingSetAndSaveRenamesAndInformsTheSets()
+        ProgramRun.Connect()
+        Dim saved = Snapshot()
+        Dim abbreviations = Path.Combine(DataDir, "Abreviations.cfg")
+        Try
+            Dim e = Open(Of Edition)(f.EditerToolStripMenuItem)
+            ProgramRun.OnUI(Sub() e.Close())
+            e = Open(Of Edition)(f.ToolStripButton_Edition_EditAbr)
+            ProgramRun.OnUI(Sub() e.Close())
+
+            File.WriteAllLines(abbreviations, File.ReadAllLines(abbreviations).Where(Function(l) Not l.StartsWith("Ember Tides ")))
+            File.WriteAllText(Path.Combine(DataDir, "BoosterPacks.cfg"), "Promo Sparks // Promo Sparks // 1 // 0.125 // 1 // 0.875 // 3 // 10 // 1 // 4 // Azure Dawn // 0 //  // False //  // False // 0.00695 // " & vbCrLf)
+            ProgramRun.OnUI(Sub() f.Check_fully_info())
+            Assert.True(ProgramRun.OnUI(Function() f.ToolStrip_Warning.Visible))
+
+            e = Open(Of Edition)(f.ToolStripButton_Warning)
+            Dim g = e.DataGridEdition
+            Dim row = Function(name As String) ProgramRun.OnUI(Function() g.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells(6).Value = name))
+            Assert.Equal(LightRouge, ProgramRun.OnUI(Function() row("Ember Tides").DefaultCellStyle.BackColor))
+            Dim count = ProgramRun.OnUI(Function() g.RowCount)
+            Press(e.Button_AddRow)
+            ProgramRun.OnUI(Sub() g.CurrentCell = g(0, g.RowCount - 1))
+            Press(e.Button_DelRow)
+            Assert.Equal(count, ProgramRun.OnUI(Function() g.RowCount))
+            ProgramRun.OnUI(Sub()
+                                Dim ember = row("Ember Tides")
+                                ember.Cells(1).Value = "ETD"
+                                ember.Cells(2).Value = "EMT"
+                                ember.Cells(4).Value = "09/2019"
+                                row("Azure Dawn").Cells(0).Value = "Dawn of Azure"
+                            End Sub)
+            Press(e.Button_Save)
+            Closed(e)
+
+            Assert.Contains("Ember Tides // ETD // EMT //  // 09/2019 // False // Ember Tides", File.ReadAllLines(abbreviations))
+            Assert.Contains("Dawn of Azure // ADW // ADW //  // 03/2019 // False // Azure Dawn", File.ReadAllLines(abbreviations))
+            Assert.Equal("Dawn of Azure", Sets().First(Function(s) s("name_gatherer") = "Azure Dawn")("name"))
+            Assert.Equal("ETD", Sets().First(Function(s) s("name_gatherer") = "Ember Tides")("code"))
+            Assert.Contains("// Dawn of Azure //", File.ReadAllText(Path.Combine(DataDir, "BoosterPacks.cfg")))
+            Assert.Contains("<![CDATA[Dawn of Azure]]>", File.ReadAllText(Path.Combine(DataDir, "formats", "name", "open.xml")))
+            Assert.False(ProgramRun.OnUI(Function() f.ToolStrip_Warning.Visible))
+        Finally
+            Restore(saved)
+            ProgramRun.OnUI(Sub()
+                                f.Check_fully_info()
+                                For Each r As DataRow In FormatDataSet(0).Tables("setlist_in_format").Rows
+                                    If r("set_name").ToString() = "Dawn of Azure" Then r("set_name") = "Azure Dawn"
+                                Next
+                            End Sub)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AbbreviationLinesGiveNameCodesDateAndPromoAndMissingOnesLeaveTheSetUninformed()
+        ProgramRun.Connect()
+        Dim saved = Snapshot()
+        Try
+            File.WriteAllLines(Path.Combine(DataDir, "Abreviations.cfg"), {
+                "Dawn of Azure // AZD // ADW // adw // 05/2018 // True // Azure Dawn",
+                "Ember Tides //  // EMT // emt // 09/2019 // False // Ember Tides"})
+            ProgramRun.OnUI(Sub() f.Check_fully_info())
+            Dim azure = Sets().First(Function(s) s("name_gatherer") = "Azure Dawn")
+            Dim ember = Sets().First(Function(s) s("name_gatherer") = "Ember Tides")
+            Dim promo = Sets().First(Function(s) s("name_gatherer") = "Promo Sparks")
+            Assert.Equal({"Dawn of Azure", "AZD", "ADW", "True", "True"}, {azure("name"), azure("code"), azure("code_official"), azure("is_promo").ToString(), azure("fully_info").ToString()})
+            Assert.True(azure("date_num") < ember("date_num"))
+            Assert.False(ember("fully_info"))
+            Assert.Equal({"Promo Sparks", "False", "False"}, {promo("name"), promo("is_promo").ToString(), promo("fully_info").ToString()})
+            Assert.True(ProgramRun.OnUI(Function() f.ToolStrip_Warning.Visible))
+        Finally
+            Restore(saved)
+            ProgramRun.OnUI(Sub() f.Check_fully_info())
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub OptionFilesKeepTheValueOnUnreadableTextAndReadBackWhatWasWritten()
+        Dim dir = Path.Combine(DataDir, "settings")
+        Try
+            ProgramRun.OnUI(Sub()
+                                File.WriteAllText(Path.Combine(dir, "test_bool.cfg"), "yes" & vbLf)
+                                File.WriteAllText(Path.Combine(dir, "test_int.cfg"), "7a" & vbLf)
+                                Dim b As New OptionBoolean("test_bool", True)
+                                Dim n As New OptionInteger("test_int", 7)
+                                b.ReadFromFile()
+                                n.ReadFromFile()
+                                Assert.Equal({"True", "7"}, {b.Value.ToString(), n.Value.ToString()})
+                                b.Value = False
+                                n.Value = -3
+                                b.WriteToFile()
+                                n.WriteToFile()
+                                Dim s As New OptionString("test_str", "£ #_")
+                                s.WriteToFile()
+                                b = New OptionBoolean("test_bool", True)
+                                n = New OptionInteger("test_int", 7)
+                                s = New OptionString("test_str", "")
+                                b.ReadFromFile()
+                                n.ReadFromFile()
+                                s.ReadFromFile()
+                                Assert.Equal({"False", "-3", "£ #_"}, {b.Value.ToString(), n.Value.ToString(), s.Value})
+                            End Sub)
+        Finally
+            For Each name In {"test_bool", "test_int", "test_str"}
+                File.Delete(Path.Combine(dir, name & ".cfg"))
+            Next
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LegalityRulesOfTheTlcPpmAndPsmFormats()
+        HaveCards()
+        Dim count = FormatDataSet.Length
+        ProgramRun.OnUI(Sub()
+                            For Each code In {"TLC", "PPM", "PSM"}
+                                Dim ds As New DataSet()
+                                ds.ReadXml(New StringReader("<mtg_format><name>t" & code & "</name><name_txt>T" & code & "</name_txt><code>" & code & "</code><legal_original_sets><set>Azure Dawn</set><set>Ember Tides</set><set>Promo Sparks</set></legal_original_sets></mtg_format>"))
+                                ds.Tables.Add("setlist_in_format").Columns.Add("set_name_gatherer")
+                                For Each r As DataRow In ds.Tables("set").Rows
+                                    ds.Tables("setlist_in_format").Rows.Add(r("set_Text"))
+                                Next
+                                FormatDataSet = FormatDataSet.Append(ds).ToArray()
+                                AvailableFormatPath = AvailableFormatPath.Append("").ToArray()
+                                AvailableFormatName = AvailableFormatName.Append("t" & code).ToArray()
+                                AvailableFormatNametxt = AvailableFormatNametxt.Append("T" & code).ToArray()
+                                AvailableFormatCode = AvailableFormatCode.Append(code).ToArray()
+                                f.MasterBaseDataSet.Tables("card").Columns.Add("legality_t" & code)
+                            Next
+                        End Sub)
+        Try
+            RunAskingTask(f.GetLegalityToolStripMenuItem)
+            Dim legality = Function(code As String, name As String) Cards().Where(Function(c) c("name") = name).Select(Function(c) c("legality_t" & code).ToString()).Distinct().Single()
+            Assert.Equal({"v", "False", "False"}, {"Tidecaller Adept", "Skyward Colossus", "Vessa, Storm Oracle"}.Select(Function(n) legality("TLC", n)))
+            Assert.Equal({"v", "b", "b"}, {"Cinder Whelp", "Tidecaller Adept", "Skyward Colossus"}.Select(Function(n) legality("PPM", n)))
+            Assert.Equal({"c", "u", "b"}, {"Cinder Whelp", "Tidecaller Adept", "Skyward Colossus"}.Select(Function(n) legality("PSM", n)))
+        Finally
+            ProgramRun.OnUI(Sub()
+                                For Each code In {"TLC", "PPM", "PSM"}
+                                    f.MasterBaseDataSet.Tables("card").Columns.Remove("legality_t" & code)
+                                Next
+                                FormatDataSet = FormatDataSet.Take(count).ToArray()
+                                AvailableFormatPath = AvailableFormatPath.Take(count).ToArray()
+                                AvailableFormatName = AvailableFormatName.Take(count).ToArray()
+                                AvailableFormatNametxt = AvailableFormatNametxt.Take(count).ToArray()
+                                AvailableFormatCode = AvailableFormatCode.Take(count).ToArray()
+                            End Sub)
+        End Try
+    End Sub
 End Class
