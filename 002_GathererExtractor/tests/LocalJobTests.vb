@@ -67,13 +67,9 @@ Module LocalJobs
         Return ProgramRun.OnUI(Function() ProgramRun.Form.MasterBaseDataSet.Tables("set").Rows.Cast(Of DataRow).ToArray())
     End Function
 
-    Public Function Cards() As DataRow()
-        Return ProgramRun.OnUI(Function() ProgramRun.Form.MasterBaseDataSet.Tables("card").Rows.Cast(Of DataRow).ToArray())
-    End Function
-
     ''' <summary>Full card data of every set, loaded again when a test before removed cards.</summary>
     Public Sub HaveCards()
-        If Cards().Length = 0 OrElse Not Sets().Where(Function(s) s("name_gatherer") <> "Ember Tides Tokens").All(Function(s) s("fully_handled")) Then
+        If ProgramRun.Cards().Length = 0 OrElse Not Sets().Where(Function(s) s("name_gatherer") <> "Ember Tides Tokens").All(Function(s) s("fully_handled")) Then
             ProgramRun.RunTask(ProgramRun.Form.DownloadAllToolStripMenuItem)
         End If
     End Sub
@@ -285,13 +281,13 @@ Public Class LocalJobTests
         ProgramRun.OnUI(Sub() d.ListBox_Ed.SelectedItem = "[EMT] Ember Tides")
         Press(d.Button_OK)
         Closed(d)
-        Assert.DoesNotContain(Cards(), Function(c) c("set") = "Ember Tides")
-        Assert.Contains(Cards(), Function(c) c("set") = "Azure Dawn")
+        Assert.DoesNotContain(ProgramRun.Cards(), Function(c) c("set") = "Ember Tides")
+        Assert.Contains(ProgramRun.Cards(), Function(c) c("set") = "Azure Dawn")
         Assert.False(Sets().First(Function(s) s("name_gatherer") = "Ember Tides")("fully_handled"))
         Assert.True(Sets().First(Function(s) s("name_gatherer") = "Azure Dawn")("fully_handled"))
 
         ProgramRun.Click(f.ToolStripButton_Remove_All)
-        Assert.Empty(Cards())
+        Assert.Empty(ProgramRun.Cards())
         Assert.DoesNotContain(Sets(), Function(s) s("fully_handled"))
     End Sub
 
@@ -303,7 +299,7 @@ Public Class LocalJobTests
         ProgramRun.OnUI(Sub() f.ToolStripComboBox_Filter.SelectedIndex = 1)
         Assert.Equal(0, ProgramRun.OnUI(Function() g.RowCount))
         ProgramRun.OnUI(Sub() f.ToolStripComboBox_Filter.SelectedIndex = 0)
-        Assert.Equal(Cards().Length, ProgramRun.OnUI(Function() g.RowCount))
+        Assert.Equal(ProgramRun.Cards().Length, ProgramRun.OnUI(Function() g.RowCount))
 
         Dim numberCol = ProgramRun.OnUI(Function() g.Columns("number").Index)
         Dim header = New DataGridViewCellMouseEventArgs(numberCol, -1, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
@@ -320,7 +316,7 @@ Public Class LocalJobTests
                                                                    Return If(f.PictureBoxCarte.Visible, f.PictureBoxCarte.Image.Size, Size.Empty)
                                                                End Function)
         Assert.Equal(Gatherer_Extractor.My.Resources.scan_not_found.Size, pick("Ashen Pact"))
-        Dim adept = Cards().First(Function(c) c("name") = "Tidecaller Adept")
+        Dim adept = ProgramRun.Cards().First(Function(c) c("name") = "Tidecaller Adept")
         Dim scan = (Options_Scan_Directory.Value & ProgramRun.OnUI(Function() GetEditionDir(adept, False)) & "Tidecaller Adept" & Options_Scan_Format.Value).Replace("\", "/")
         Directory.CreateDirectory(Path.GetDirectoryName(scan))
         Using b As New Bitmap(12, 17)
@@ -338,7 +334,7 @@ Public Class LocalJobTests
         HaveCards()
         Assert.True(ProgramRun.OnUI(Function() f.ToolStripButton_GetLegality.Enabled))
         RunAskingTask(f.GetLegalityToolStripMenuItem)
-        Dim legality = Function(name As String) Cards().Where(Function(c) c("name") = name).Select(Function(c) CStr(c("legality_open"))).Distinct().Single()
+        Dim legality = Function(name As String) ProgramRun.Cards().Where(Function(c) c("name") = name).Select(Function(c) CStr(c("legality_open"))).Distinct().Single()
         Assert.Equal("b", legality("Fireforge Drake"))
         Assert.Equal("r", legality("Tidecaller Adept"))
         Assert.Equal("g", legality("Vessa, Storm Oracle"))
@@ -350,7 +346,7 @@ Public Class LocalJobTests
     Public Sub OriginalPrintingsTaskMarksTheEarliestSetAndCountsPrintings()
         HaveCards()
         RunAskingTask(f.GetReprintOriginalToolStripMenuItem)
-        Dim whelps = Cards().Where(Function(c) c("name") = "Cinder Whelp").ToArray()
+        Dim whelps = ProgramRun.Cards().Where(Function(c) c("name") = "Cinder Whelp").ToArray()
         Assert.Equal(2, whelps.Length)
         Assert.All(whelps, Sub(c) Assert.Equal("2", CStr(c("print_number"))))
         Assert.True(whelps.Single(Function(c) c("set") = "Ember Tides")("is_original"))
@@ -360,8 +356,8 @@ Public Class LocalJobTests
     <Fact>
     Public Sub HarmonizeTaskCopiesTheRulesDataOfTheBasePrinting()
         HaveCards()
-        Dim promo = Cards().First(Function(c) c("name") = "Cinder Whelp" AndAlso c("set") = "Promo Sparks")
-        Dim base = Cards().First(Function(c) c("name") = "Cinder Whelp" AndAlso c("set") = "Ember Tides")
+        Dim promo = ProgramRun.Cards().First(Function(c) c("name") = "Cinder Whelp" AndAlso c("set") = "Promo Sparks")
+        Dim base = ProgramRun.Cards().First(Function(c) c("name") = "Cinder Whelp" AndAlso c("set") = "Ember Tides")
         ProgramRun.OnUI(Sub() promo("ability") = "altered")
         RunAskingTask(f.HarmonizeBDDToolStripMenuItem)
         Assert.Equal(base("ability"), promo("ability"))
@@ -567,7 +563,7 @@ Public Class LocalJobTests
                         End Sub)
         Try
             RunAskingTask(f.GetLegalityToolStripMenuItem)
-            Dim legality = Function(code As String, name As String) Cards().Where(Function(c) c("name") = name).Select(Function(c) c("legality_t" & code).ToString()).Distinct().Single()
+            Dim legality = Function(code As String, name As String) ProgramRun.Cards().Where(Function(c) c("name") = name).Select(Function(c) c("legality_t" & code).ToString()).Distinct().Single()
             Assert.Equal({"v", "False", "False"}, {"Tidecaller Adept", "Skyward Colossus", "Vessa, Storm Oracle"}.Select(Function(n) legality("TLC", n)))
             Assert.Equal({"v", "b", "b"}, {"Cinder Whelp", "Tidecaller Adept", "Skyward Colossus"}.Select(Function(n) legality("PPM", n)))
             Assert.Equal({"c", "u", "b"}, {"Cinder Whelp", "Tidecaller Adept", "Skyward Colossus"}.Select(Function(n) legality("PSM", n)))

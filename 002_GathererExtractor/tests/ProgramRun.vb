@@ -56,6 +56,11 @@ Public Class ProgramRun
         WaitUntil(Function() Not Form.BWkMAJ.IsBusy AndAlso Form.MenuStrip_FenetrePrincipale.Enabled, 600)
     End Sub
 
+    ''' <summary>The rows of the card table.</summary>
+    Public Shared Function Cards() As DataRow()
+        Return OnUI(Function() Form.MasterBaseDataSet.Tables("card").Rows.Cast(Of DataRow).ToArray())
+    End Function
+
     Public Shared Function Fetch(url As String) As String
         Try
             Using client As New WebClient With {.Encoding = Text.Encoding.UTF8}

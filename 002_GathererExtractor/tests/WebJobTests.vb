@@ -36,7 +36,7 @@ Public Class WebJobTests
         ProgramRun.Connect()
         ProgramRun.Click(f.ToolStripButton_Remove_All)
         ProgramRun.RunTask(f.DownloadToolStripMenuItem)
-        Dim rows = WebJobs.Cards()
+        Dim rows = ProgramRun.Cards()
         Dim adept = rows.First(Function(r) r("id") = "1001")
         Assert.Equal("Tidecaller Adept", adept("name"))
         Assert.Equal("Azure Dawn", adept("set"))
@@ -59,7 +59,7 @@ Public Class WebJobTests
             ProgramRun.OnUI(Sub() Options_GetPricing.Value = False)
             WebJobs.ToggleDownloadLanguage("FR", "CN")
         End Try
-        Dim rows = WebJobs.Cards()
+        Dim rows = ProgramRun.Cards()
         Dim adept = rows.First(Function(r) r("id") = "1001")
         Assert.Equal("Creature — Merfolk Wizard", adept("type"))
         Assert.Equal("{1}{U}", adept("manacost"))
@@ -81,7 +81,7 @@ Public Class WebJobTests
         Using img = Image.FromFile(Path.Combine(dir1, "ADW", "Tidecaller Adept.full.jpg"))
             Assert.Equal(205, img.Width)
         End Using
-        Assert.Equal("4", WebJobs.Cards().First(Function(r) r("id") = "1001")("status"))
+        Assert.Equal("4", ProgramRun.Cards().First(Function(r) r("id") = "1001")("status"))
 
         Dim dir2 = WebJobs.ScanRun(f.DownloadAllScanToolStripMenuItem, Sub()
                                                                             Options_Scan_URLSource.Value = URL_scryfall
@@ -107,7 +107,7 @@ Public Class WebJobTests
                                                                  Options_Scan_Language.Value = "FR"
                                                              End Sub)
         Assert.True(File.Exists(Path.Combine(dir, "Tidecaller Adept.full.jpg")))
-        Dim rows = WebJobs.Cards()
+        Dim rows = ProgramRun.Cards()
         Assert.Equal("4", rows.First(Function(r) r("id") = "1001")("status"))
         Assert.Equal("1", rows.First(Function(r) r("id") = "1002")("status"))
         Directory.Delete(dir, True)
@@ -120,7 +120,7 @@ Public Class WebJobTests
         ProgramRun.Click(f.ToolStripButton_Remove_All)
         ProgramRun.RunTask(f.DownloadToolStripMenuItem)
         ProgramRun.RunTask(f.ToolStripButton_GetPrice)
-        Dim rows = WebJobs.Cards()
+        Dim rows = ProgramRun.Cards()
         Dim adept = rows.First(Function(r) r("id") = "1001")
         Assert.Equal("0.10", adept("pricing_EUR"))
         Assert.Equal("0.12", adept("pricing_USD"))
@@ -179,10 +179,6 @@ End Class
 
 ''' <summary>Helpers of the web job tests.</summary>
 Public Module WebJobs
-    Public Function Cards() As DataRow()
-        Return ProgramRun.OnUI(Function() ProgramRun.Form.MasterBaseDataSet.Tables("card").Rows.Cast(Of DataRow).ToArray())
-    End Function
-
     ''' <summary>Ticks or unticks languages of the main window's download-language menu, then clicks its quit item.</summary>
     Public Sub ToggleDownloadLanguage(ParamArray abrs As String())
         ProgramRun.OnUI(Sub()
