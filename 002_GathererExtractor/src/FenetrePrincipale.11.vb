@@ -312,7 +312,7 @@ Partial Public Class FenetrePrincipale
                         myrange_temp_A = myrange.Cells.Range(myrange.Cells(2 + w * Nombre_de_lignes_max_universel, 1), myrange.Cells(2 + (w + 1) * Nombre_de_lignes_max_universel - 1, c))
                         myrange_temp_A.Value2 = Tableau_combien_vas_on_ecrire
                         'et on écrit
-                    Else
+                    ElseIf MasterBaseDataSet.Tables("card").Rows.Count > n * Nombre_de_lignes_max_universel Then
                         'pareil mais cette fois sur le reste
                         ReDim Tableau_combien_vas_on_ecrire(MasterBaseDataSet.Tables("card").Rows.Count - n * Nombre_de_lignes_max_universel, c - 1) 'on ajuste dynamiquement le tableau_du_reste au dernier carré
                         For j = n * Nombre_de_lignes_max_universel To MasterBaseDataSet.Tables("card").Rows.Count - 1
