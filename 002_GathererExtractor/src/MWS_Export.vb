@@ -88,7 +88,7 @@ Public Class MWS_Export
             .ForeColor = DefaultControlForeColor
             .BackColor = DefaultControlBackColor
             .Text = Lbl_LT(15, 1)
-            If _sender = "SQL" Then .Visible = False
+            .Visible = _sender <> "SQL"
         End With
 
         With RadioButton_OnePerSet
@@ -112,9 +112,8 @@ Public Class MWS_Export
         With ComboBox_ChooseEd
             .ForeColor = DefaultControlForeColor
             .BackColor = DefaultControlWindowColor
-            If _sender = "SQL" Then
-                .Visible = False
-            Else
+            .Visible = _sender <> "SQL"
+            If _sender <> "SQL" Then
                 ' Setting index 0 throws on an empty list, so the combo must be filled before the
                 ' form loads unless Sender is "SQL".
                 .SelectedIndex = 0

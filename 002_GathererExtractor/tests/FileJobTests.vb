@@ -173,6 +173,14 @@ Public Class FileJobTests
         Assert.DoesNotContain("Cinder Whelp", text)
     End Sub
 
+    ''' <summary>One dialog serves the SQL export (no set list) and the MWS and Octogon exports: its set list shows again after an SQL export.</summary>
+    <Fact>
+    Public Sub ExportDialogShowsItsSetListAgainAfterAnSqlExport()
+        ProgramRun.RunTask(ProgramRun.Form.DownloadAllToolStripMenuItem)
+        Steps.ExportSql(Path.Combine(Work, "before-mws.sql"), False)
+        Assert.StartsWith("MWS EMT Spoiler List", Steps.ExportMws(Path.Combine(Work, "EMT-after-sql.txt"), "Ember Tides"))
+    End Sub
+
     ''' <summary>
     ''' The MWS and Octogon dialog lists only complete sets: the set chosen there is the one exported,
     ''' also when an incomplete set comes first in the card table.
@@ -229,16 +237,19 @@ Public Module Steps
                              End Function)
     End Sub
 
-    ''' <summary>Answers the export dialog: one set chosen in its list, or one file per set.</summary>
+    ''' <summary>Answers the export dialog: one set chosen in its list (cancelled, and failing, when the list is not shown), or one file per set.</summary>
     Public Sub ChooseExport(onePerSet As Boolean, edition As String)
+        Dim listShown = True
         ProgramRun.WaitUntil(Function()
                                  Dim d = Application.OpenForms.OfType(Of MWS_Export).FirstOrDefault(Function(x) x.Visible)
                                  If d Is Nothing Then Return False
                                  If onePerSet Then d.RadioButton_OnePerSet.Checked = True Else d.RadioButton_SingleSet.Checked = True
+                                 listShown = edition Is Nothing OrElse d.ComboBox_ChooseEd.Visible
                                  If edition IsNot Nothing Then d.ComboBox_ChooseEd.SelectedItem = edition
-                                 d.BeginInvoke(New Action(AddressOf d.Button_OK.PerformClick))
+                                 d.BeginInvoke(New Action(AddressOf If(listShown, d.Button_OK, d.Button_Cancel).PerformClick))
                                  Return True
                              End Function)
+        Assert.True(listShown, "the export dialog shows no set list")
     End Sub
 
     ''' <summary>Closes the message boxes the program shows (an error box, a warning) and returns their texts.</summary>
