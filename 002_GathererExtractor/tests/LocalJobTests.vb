@@ -478,6 +478,7 @@ Public Class LocalJobTests
             Restore(saved)
             ProgramRun.OnUI(Sub()
                                 f.Check_fully_info()
+                                Gatherer_Extractor.My.MyProject.Forms.Options.Update_BDD_Setcode()
                                 For Each r As DataRow In FormatDataSet(0).Tables("setlist_in_format").Rows
                                     If r("set_name").ToString() = "Dawn of Azure" Then r("set_name") = "Azure Dawn"
                                 Next
