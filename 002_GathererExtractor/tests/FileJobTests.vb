@@ -1,7 +1,3 @@
-Imports System.Text
-Imports System.Xml.Linq
-Imports Gatherer_Extractor
-
 ''' <summary>
 ''' Save, Open and the five exports, run from the File menu as a user runs them: the menu is opened
 ''' (which sets its items), the item clicked, the export dialog and the file dialog answered.

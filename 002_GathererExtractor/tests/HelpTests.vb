@@ -1,8 +1,3 @@
-Imports System.Drawing
-Imports System.Reflection
-Imports System.Threading
-Imports Gatherer_Extractor
-
 ''' <summary>Help menu dialogs, the legality legend and the web links handed to xdg-open.</summary>
 <Collection("program")>
 Public Class HelpTests

@@ -1,8 +1,3 @@
-Imports System.ComponentModel
-Imports System.Reflection
-Imports System.Drawing
-Imports Gatherer_Extractor
-
 ''' <summary>Dialogs opened from the main window, and the data folder put back after a test.</summary>
 Module LocalJobs
     Public ReadOnly DataDir As String = Path.Combine(ProgramRun.Dir, "data")

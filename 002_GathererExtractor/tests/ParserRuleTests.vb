@@ -1,5 +1,3 @@
-Imports Gatherer_Extractor
-
 ''' <summary>Rules of the page and card-API parsers the download jobs rest on.</summary>
 <Collection("program")>
 Public Class ParserRuleTests

@@ -1,8 +1,3 @@
-Imports System.Net
-Imports System.Net.Sockets
-Imports System.Threading
-Imports Gatherer_Extractor
-
 ''' <summary>
 ''' Starts the program once for all tests as My.Application does: the default instance of
 ''' FenetrePrincipale runs its message loop on a thread of its own, and the web stand-in

@@ -1,5 +1,3 @@
-Imports Gatherer_Extractor
-
 <Collection("program")>
 Public Class StartTests
     Public Sub New(run As ProgramRun)

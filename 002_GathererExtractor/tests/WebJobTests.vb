@@ -1,10 +1,3 @@
-Imports System.Diagnostics
-Imports System.Drawing
-Imports System.Net
-Imports System.Net.Sockets
-Imports System.Reflection
-Imports Gatherer_Extractor
-
 <Collection("program")>
 Public Class WebJobTests
     Public Sub New(run As ProgramRun)
