@@ -4,7 +4,7 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Public Sub MainWindowOpensWithEnglishTextsAndEmptyGrids()
+    Public Sub MainWindowOpensWithEnglishTextsAndBuildsTheGrids()
         Dim f = ProgramRun.Form
         Assert.Equal("File", ProgramRun.OnUI(Function() f.FichierToolStripMenuItem.Text))
         Assert.StartsWith("Cards", ProgramRun.OnUI(Function() f.Lbl_GroupBox_Base.Text))
