@@ -50,14 +50,14 @@ Public Module Global_Variables
     '**** Variables of URL load-Site ****
     '************************************
     ''' <summary>
-    ''' The first line of data\settings\NAME.cfg, read like the other settings, or defaultUrl when
+    ''' The first line of data\settings\NAME.cfg, read as the other settings are, or defaultUrl when
     ''' there is none. SoftwareDirectory is declared above, so it is set when the fields below call
     ''' this.
     ''' </summary>
     Private Function UrlSetting(name As String, defaultUrl As String) As String
-        Dim path As String = SoftwareDirectory & "\data\settings\" & name & ".cfg"
-        If IO.File.Exists(path) Then Return If(IO.File.ReadLines(path).FirstOrDefault(), defaultUrl)
-        Return defaultUrl
+        Dim setting As New OptionString(name, defaultUrl)
+        setting.ReadFromFile()
+        Return setting.Value
     End Function
     Public URL_gatherer As String = UrlSetting("URL_gatherer", "http://gatherer.wizards.com")
     Public URL_scryfall As String = UrlSetting("URL_scryfall", "https://img.scryfall.com")
