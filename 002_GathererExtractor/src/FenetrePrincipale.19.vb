@@ -51,7 +51,7 @@ Partial Public Class FenetrePrincipale
 
         Do While True
             CouleurIndex = Img1.Getpixel(offsetImg.Width, offsetImg.Height)
-            If ((CouleurIndex.R - couleurFond.R) ^ 2 < seuilcouleur) And ((CouleurIndex.G - couleurFond.G) ^ 2 < seuilcouleur) And ((CouleurIndex.B - couleurFond.B) ^ 2 < seuilcouleur) Then
+            If ((CInt(CouleurIndex.R) - couleurFond.R) ^ 2 < seuilcouleur) And ((CInt(CouleurIndex.G) - couleurFond.G) ^ 2 < seuilcouleur) And ((CInt(CouleurIndex.B) - couleurFond.B) ^ 2 < seuilcouleur) Then
                 offsetImg.Height = offsetImg.Height + 1
             Else
                 Exit Do
@@ -61,7 +61,7 @@ Partial Public Class FenetrePrincipale
         ' The side margin is measured from the right edge inward, then applied to both sides.
         Do While True
             CouleurIndex = Img1.Getpixel(largeurOri - offsetImgBlackBorder.Width, offsetImgBlackBorder.Height)
-            If ((CouleurIndex.R - couleurFond.R) ^ 2 < seuilcouleur) And ((CouleurIndex.G - couleurFond.G) ^ 2 < seuilcouleur) And ((CouleurIndex.B - couleurFond.B) ^ 2 < seuilcouleur) Then
+            If ((CInt(CouleurIndex.R) - couleurFond.R) ^ 2 < seuilcouleur) And ((CInt(CouleurIndex.G) - couleurFond.G) ^ 2 < seuilcouleur) And ((CInt(CouleurIndex.B) - couleurFond.B) ^ 2 < seuilcouleur) Then
                 offsetImgBlackBorder.Width = offsetImgBlackBorder.Width + 1
             Else
                 Exit Do

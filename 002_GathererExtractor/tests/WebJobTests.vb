@@ -75,6 +75,7 @@ Public Class WebJobTests
             Assert.Equal(205, img.Width)
         End Using
         Assert.Equal("4", ProgramRun.Cards().First(Function(r) r("id") = "1001")("status"))
+        Assert.True(File.Exists(Path.Combine(dir1, "PSPK", "Cinder Whelp.full.jpg")))
 
         Dim dir2 = WebJobs.ScanRun(f.DownloadAllScanToolStripMenuItem, Sub()
                                                                             Options_Scan_URLSource.Value = URL_scryfall
@@ -104,6 +105,21 @@ Public Class WebJobTests
         Assert.Equal("4", rows.First(Function(r) r("id") = "1001")("status"))
         Assert.Equal("1", rows.First(Function(r) r("id") = "1002")("status"))
         Directory.Delete(dir, True)
+    End Sub
+
+    <Fact>
+    Public Sub ScansWithoutSubFolderGoIntoTheShippedScanFolder()
+        Dim f = ProgramRun.Form
+        Dim pics = Path.Combine(ProgramRun.Dir, "pics")
+        Dim dir = WebJobs.ScanRun(f.DownloadScanToolStripMenuItem, Sub()
+                                                                      Options_Scan_Directory.Value = Options_Scan_Directory.DefaultValue
+                                                                      Options_Scan_CreateSubDir.Value = False
+                                                                  End Sub)
+        Directory.Delete(dir)
+        Dim scans = Directory.GetFiles(pics, "*.full.jpg")
+        Array.ForEach(scans, AddressOf File.Delete)
+        Assert.Contains(Path.Combine(pics, "Tidecaller Adept.full.jpg"), scans)
+        Assert.Equal(Lbl_LT(4, 9), ProgramRun.OnUI(Function() f.LabelInfo.Text))
     End Sub
 
     <Fact>
