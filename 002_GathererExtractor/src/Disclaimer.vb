@@ -16,9 +16,8 @@ Public Class Disclaimer
         LabelVersion.Text = Global_Variables.SoftwareNameShort
         Lbl_Copyright.Text = "Wrenfield, Eastmarsh (Examplia)"
         ' This overrides the designer height of 462 so the bottom of the PayPal button, at y 459
-        ' (419 + 40), fits inside the client area: 373 x 464 at the designer's scale, measured from
-        ' the controls so that it still fits once the form is scaled to another font.
-        Me.ClientSize = New System.Drawing.Size(GroupBox1.Right + 8, BoutonPaypal.Bottom + 5)
+        ' (419 + 40), fits inside the client area.
+        Me.ClientSize = New System.Drawing.Size(373, 464)
         Me.BackColor = Global_Variables.DefaultControlBackColor
         With GroupBox1
             .BackColor = Global_Variables.DefaultControlBackColor
@@ -26,8 +25,6 @@ Public Class Disclaimer
         ' The labels use transparent backgrounds so the group box's themed colour shows behind
         ' them.
         With LabelVersion
-            ' Sized to its text, so a taller substitute font is not clipped away.
-            .AutoSize = True
             .ForeColor = Global_Variables.DefaultControlForeColor
             .BackColor = Color.Transparent
         End With
@@ -54,7 +51,8 @@ Public Class Disclaimer
             .GridColor = Global_Variables.DefaultControlBackColor
             .DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomLeft
             ' The row template only affects rows added after it is set, so this must stay ahead of
-            ' the Rows.Add calls. Mono draws no text in a row lower than the font height + 5.
+            ' the Rows.Add calls. Mono draws no text in a row lower than the font height + 4, and
+            ' + 5 for the first row, which gets a top border while the column headers are hidden.
             .RowTemplate.Height = 18
             With .DefaultCellStyle
                 .ForeColor = Global_Variables.DefaultControlForeColor

@@ -525,7 +525,7 @@ Partial Public Class FenetrePrincipale
             .MultiSelect = False
             ' The user cannot start editing a card cell; only code can.
             .EditMode = DataGridViewEditMode.EditProgrammatically
-            .RowTemplate.Height = 18
+            .RowTemplate.Height = 17
 
             ' Paramétrage des colonnes
             'Creation des colonnes

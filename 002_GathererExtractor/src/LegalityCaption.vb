@@ -39,6 +39,8 @@ Public Class LegalityCaption
             .BackgroundColor = Global_Variables.DefaultControlBackColor
             .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
             .MultiSelect = False
+            ' Mono draws no text in the first row, which gets a top border while the column
+            ' headers are hidden, when it is lower than the font height + 5.
             .RowTemplate.Height = 18
             .BackgroundColor = Global_Variables.DefaultControlBackColor
             .GridColor = Global_Variables.DefaultControlBackColor

@@ -22,6 +22,11 @@ Module LocalJobs
         ProgramRun.Form.BeginInvoke(New Action(AddressOf b.PerformClick))
     End Sub
 
+    ''' <summary>Whether the whole of a control lies inside its window's client area.</summary>
+    Public Function InsideWindow(c As Control) As Boolean
+        Return ProgramRun.OnUI(Function() c.FindForm().ClientRectangle.Contains(c.FindForm().RectangleToClient(c.Parent.RectangleToScreen(c.Bounds))))
+    End Function
+
     Public Sub Press(item As ToolStripItem)
         ProgramRun.Click(item)
     End Sub
@@ -273,6 +278,7 @@ Public Class LocalJobTests
                             f.ToolStripSplitButton_Delete.HideDropDown()
                         End Sub)
         Dim d = Open(Of SetToDelete)(f.ToolStripButton_Remove_Set)
+        Assert.True(InsideWindow(d.Button_OK))
         ProgramRun.OnUI(Sub() d.ListBox_Ed.SelectedItem = "[EMT] Ember Tides")
         Press(d.Button_OK)
         Closed(d)
@@ -459,6 +465,7 @@ Public Class LocalJobTests
                                 ember.Cells(4).Value = "09/2019"
                                 row("Azure Dawn").Cells(0).Value = "Dawn of Azure"
                             End Sub)
+            Assert.True(InsideWindow(e.Button_Save))
             Press(e.Button_Save)
             Closed(e)
 
