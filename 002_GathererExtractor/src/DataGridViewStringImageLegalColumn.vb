@@ -45,7 +45,7 @@ Public Class CustomImageLegalCell
     ''' options share a value, the first match wins, and any other string shows legality_nothing.
     ''' </summary>
     Protected Overrides Function GetFormattedValue(ByVal value As Object, ByVal rowIndex As Integer, ByRef cellStyle As DataGridViewCellStyle, ByVal valueTypeConverter As TypeConverter, ByVal formattedValueTypeConverter As TypeConverter, ByVal context As DataGridViewDataErrorContexts) As Object
-        If value.GetType() Is GetType(String) Then
+        If TypeOf value Is String Then
             If value = Global_Variables.Options_Legality_Legal.Value Then
                 dotImage = My.Resources.legality_legal
             ElseIf value = Global_Variables.Options_Legality_Banned.Value Then
@@ -63,8 +63,8 @@ Public Class CustomImageLegalCell
             End If
             Return dotImage
         End If
-        ' Non-string values such as DBNull also show legality_nothing instead of the base
-        ' formatting. A Nothing value throws at the type check.
+        ' Non-string values such as DBNull or Nothing also show legality_nothing instead of the
+        ' base formatting.
         Return My.Resources.legality_nothing
     End Function
 End Class

@@ -43,8 +43,8 @@ Public Class CustomImageStarCell
     End Property
 
     Protected Overrides Function GetFormattedValue(ByVal value As Object, ByVal rowIndex As Integer, ByRef cellStyle As DataGridViewCellStyle, ByVal valueTypeConverter As TypeConverter, ByVal formattedValueTypeConverter As TypeConverter, ByVal context As DataGridViewDataErrorContexts) As Object
-        ' A Nothing value throws here. Non-string values such as DBNull get the base formatting.
-        If value.GetType() Is GetType(String) Then
+        ' Non-string values such as DBNull or Nothing get the base formatting.
+        If TypeOf value Is String Then
             ' An empty string shows the same image as "-1". Any string outside "-1".."4" returns
             ' the image this cell last stored, or Nothing.
             If value = "" Then value = "-1"

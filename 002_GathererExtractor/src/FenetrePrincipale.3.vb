@@ -396,6 +396,9 @@ Partial Public Class FenetrePrincipale
         ToolStripMenuItemQuit1.Tag = "quit"
         AddHandler ToolStripMenuItemQuit1.MouseDown, AddressOf LanguageQuit_MouseDown
         ToolStripSplitButtonLanguage.DropDownItems.Add(ToolStripMenuItemQuit1)
+        ' Mono hides the drop-down on an item's mouse-up whatever AutoClose says; a language click
+        ' keeps it open until Close turns AutoClose back on.
+        AddHandler ToolStripSplitButtonLanguage.DropDown.Closing, Sub(s, ev) ev.Cancel = Not ToolStripSplitButtonLanguage.DropDown.AutoClose
 
 
         With DataGridView_Editions

@@ -93,9 +93,11 @@ Public Class OptionBoolean
     End Sub
 
     ''' <summary>
-    ''' PreviousValue stays as it was.
+    ''' PreviousValue takes the value replaced, as Save_Options does, so Modify_fromOptions
+    ''' applies the change.
     ''' </summary>
     Public Sub RestoreDefault()
+        _previousvalue = _value
         _value = _defaultvalue
     End Sub
 End Class

@@ -87,7 +87,9 @@ Public Class OptionInteger
         End Try
     End Sub
     Public Sub RestoreDefault()
-        ' PreviousValue and the saved file stay unchanged until WriteToFile is called.
+        ' PreviousValue takes the value replaced, as Save_Options does; the saved file stays
+        ' unchanged until WriteToFile is called.
+        _previousvalue = _value
         _value = _defaultvalue
     End Sub
 

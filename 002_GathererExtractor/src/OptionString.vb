@@ -98,6 +98,9 @@ Public Class OptionString
     End Sub
 
     Public Sub RestoreDefault()
+        ' PreviousValue takes the value replaced, as Save_Options does, so Modify_fromOptions
+        ' applies the change.
+        _previousvalue = _value
         _value = _defaultvalue
     End Sub
 End Class

@@ -562,6 +562,8 @@ Partial Public Class Options
             Tool_Quit.Tag = "quit"
             AddHandler Tool_Quit.MouseDown, AddressOf LanguageQuit_MouseDown
             .DropDownItems.Add(Tool_Quit)
+            ' Mono hides the drop-down on an item's mouse-up whatever AutoClose says.
+            AddHandler .DropDown.Closing, Sub(s, ev) ev.Cancel = Not ToolStripSplitButtonLangue.DropDown.AutoClose
 
         End With
 

@@ -134,13 +134,20 @@ Public Class LocalJobTests
 
     <Fact>
     Public Sub RestoreDefaultsAsksThenPutsBackTheOptionsAndDeletesTheSettingsFiles()
+        HaveCards()
         Dim saved = Snapshot()
+        Dim adept = Function() CStr(ProgramRun.Cards().First(Function(c) c("id") = "1001")("ability"))
         Try
+            Dim o = Open(Of Options)(f.OptionsToolStripMenuItem)
+            ProgramRun.OnUI(Sub() o.TextBox_SautLigne.Text = "<br>")
+            Press(o.Button_OK)
+            Closed(o)
+            Assert.Contains("<br>", adept())
             ProgramRun.OnUI(Sub()
                                 Options_IncludeE.Value = True
                                 Options_CSVSeparator.Value = ";"
                             End Sub)
-            Dim o = Open(Of Options)(f.OptionsToolStripMenuItem)
+            o = Open(Of Options)(f.OptionsToolStripMenuItem)
             Press(o.Button_RestoreDefault)
             ProgramRun.AnswerMessageBox(DialogResult.No)
             Assert.True(ProgramRun.OnUI(Function() o.Visible AndAlso Options_IncludeE.Value))
@@ -149,6 +156,8 @@ Public Class LocalJobTests
             Closed(o)
             Assert.False(Options_IncludeE.Value)
             Assert.Equal("||", Options_CSVSeparator.Value)
+            Assert.Contains("£", adept())
+            Assert.DoesNotContain("<br>", adept())
             Assert.Empty(Directory.GetFiles(Path.Combine(DataDir, "settings"), "*.cfg"))
         Finally
             Restore(saved)
@@ -156,30 +165,19 @@ Public Class LocalJobTests
     End Sub
 
     <Fact>
-    Public Sub OptionsLanguageMenuTicksADownloadLanguageAndQuitWritesTheChoice()
+    Public Sub OptionsLanguageMenuTicksTwoDownloadLanguagesAndQuitWritesTheChoice()
         Dim saved = Snapshot()
         Dim o = Open(Of Options)(f.OptionsToolStripMenuItem)
         Try
-            Dim items = ProgramRun.OnUI(Function()
-                                            o.ToolStripSplitButtonLangue.ShowDropDown()
-                                            Return o.ToolStripSplitButtonLangue.DropDownItems.Cast(Of ToolStripItem).ToArray()
-                                        End Function)
-            Dim french = items.First(Function(i) "FR".Equals(i.Tag))
-            Dim quit = items.First(Function(i) "quit".Equals(i.Tag))
-            Dim down = New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)
-            Raise(french, "OnMouseDown", down)
-            Assert.True(ProgramRun.OnUI(Function() DirectCast(french, ToolStripMenuItem).Checked))
-            Raise(quit, "OnMouseDown", down)
-            Assert.Contains("FR//True", File.ReadAllLines(Path.Combine(DataDir, "settings", "LanguageToDownload.cfg")))
-            Assert.True(LangueDispo_ToDownload(Array.IndexOf(LangueDispo_Abr, "FR")))
-            Raise(french, "OnMouseDown", down)
-            Raise(quit, "OnMouseDown", down)
+            WebJobs.ToggleDownloadLanguage(o.ToolStripSplitButtonLangue, "FR", "DE")
+            Dim lines = File.ReadAllLines(Path.Combine(DataDir, "settings", "LanguageToDownload.cfg"))
+            Assert.Contains("FR//True", lines)
+            Assert.Contains("DE//True", lines)
+            Assert.False(ProgramRun.OnUI(Function() o.ToolStripSplitButtonLangue.DropDown.Visible))
+            WebJobs.ToggleDownloadLanguage(o.ToolStripSplitButtonLangue, "FR", "DE")
             Assert.False(LangueDispo_ToDownload(Array.IndexOf(LangueDispo_Abr, "FR")))
         Finally
-            ProgramRun.OnUI(Sub()
-                                o.ToolStripSplitButtonLangue.HideDropDown()
-                                o.Close()
-                            End Sub)
+            ProgramRun.OnUI(Sub() o.Close())
             Restore(saved)
         End Try
     End Sub
@@ -287,6 +285,19 @@ Public Class LocalJobTests
         Assert.False(Sets().First(Function(s) s("name_gatherer") = "Ember Tides")("fully_handled"))
         Assert.True(Sets().First(Function(s) s("name_gatherer") = "Azure Dawn")("fully_handled"))
 
+        d = Open(Of SetToDelete)(f.ToolStripButton_Remove_Set)
+        ProgramRun.OnUI(Sub()
+                            For i = 0 To d.ListBox_Ed.Items.Count - 1
+                                d.ListBox_Ed.SetSelected(i, True)
+                            Next
+                        End Sub)
+        Press(d.Button_OK)
+        Closed(d)
+        ProgramRun.OnUI(Sub() f.DataGrid_Base.Refresh())
+        Assert.Empty(ProgramRun.Cards())
+        Assert.False(Sets().First(Function(s) s("name_gatherer") = "Azure Dawn")("fully_handled"))
+
+        ProgramRun.RunTask(f.DownloadToolStripMenuItem)
         ProgramRun.Click(f.ToolStripButton_Remove_All)
         Assert.Empty(ProgramRun.Cards())
         Assert.DoesNotContain(Sets(), Function(s) s("fully_handled"))
@@ -338,7 +349,7 @@ Public Class LocalJobTests
         Dim legality = Function(name As String) ProgramRun.Cards().Where(Function(c) c("name") = name).Select(Function(c) CStr(c("legality_open"))).Distinct().Single()
         Assert.Equal("b", legality("Fireforge Drake"))
         Assert.Equal("r", legality("Tidecaller Adept"))
-        Assert.Equal("g", legality("Vessa, Storm Oracle"))
+        Assert.Equal("r", legality("Vessa, Storm Oracle"))
         Assert.Equal("v", legality("Cinder Whelp"))
         Assert.Equal("v", legality("Glimmer Sprite"))
     End Sub
@@ -387,7 +398,7 @@ Public Class LocalJobTests
             ProgramRun.OnUI(Sub() o.DataGrid_banned.CurrentCell = o.DataGrid_banned(0, o.DataGrid_banned.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells(0).Value = "Card One").Index))
             Press(o.ToolStripButton_banned_Delete)
             Assert.Equal({"Ashen Pact", "Card Two", "Fireforge Drake"}, ProgramRun.OnUI(Function() o.DataGrid_banned.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)).ToArray()))
-            Assert.StartsWith("Vessa", ProgramRun.OnUI(Function() CStr(o.DataGrid_RestrictedOrGeneral(0, 1).Value)))
+            Assert.Equal({"Tidecaller Adept", "Vessa, Storm Oracle"}, ProgramRun.OnUI(Function() o.DataGrid_RestrictedOrGeneral.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)).ToArray()))
             Press(o.ToolStripButton_sets_Add)
             entry("No Such Set")
             ProgramRun.AnswerMessageBox(DialogResult.OK)

@@ -43,14 +43,15 @@ Public Class WebJobTests
     <Fact>
     Public Sub FullDownloadFillsEveryCardField()
         Dim f = ProgramRun.Form
-        WebJobs.ToggleDownloadLanguage("FR", "CN")
+        WebJobs.ToggleDownloadLanguage(f.ToolStripSplitButtonLanguage, "FR", "CN")
         Assert.Contains("FR//True", File.ReadAllText(Path.Combine(ProgramRun.Dir, "data", "settings", "LanguageToDownload.cfg")))
+        Assert.Contains("CN//True", File.ReadAllText(Path.Combine(ProgramRun.Dir, "data", "settings", "LanguageToDownload.cfg")))
         ProgramRun.OnUI(Sub() Options_GetPricing.Value = True)
         Try
             ProgramRun.RunTask(f.DownloadAllToolStripMenuItem)
         Finally
             ProgramRun.OnUI(Sub() Options_GetPricing.Value = False)
-            WebJobs.ToggleDownloadLanguage("FR", "CN")
+            WebJobs.ToggleDownloadLanguage(f.ToolStripSplitButtonLanguage, "FR", "CN")
         End Try
         Dim rows = ProgramRun.Cards()
         Dim adept = rows.First(Function(r) r("id") = "1001")
@@ -188,19 +189,22 @@ End Class
 
 ''' <summary>Helpers of the web job tests.</summary>
 Public Module WebJobs
-    ''' <summary>Ticks or unticks languages of the main window's download-language menu, then clicks its quit item.</summary>
-    Public Sub ToggleDownloadLanguage(ParamArray abrs As String())
+    ''' <summary>
+    ''' Ticks or unticks languages of a download-language menu, then clicks its quit item: each a
+    ''' click (move, press, release) on the drop-down, reopened first if a click has closed it.
+    ''' </summary>
+    Public Sub ToggleDownloadLanguage(menu As ToolStripDropDownItem, ParamArray abrs As String())
         ProgramRun.OnUI(Sub()
-                            Dim items = ProgramRun.Form.ToolStripSplitButtonLanguage.DropDownItems.Cast(Of ToolStripItem)
-                            For Each abr In abrs
-                                MouseDown(items.First(Function(i) abr.Equals(i.Tag)))
+                            Dim items = menu.DropDownItems.Cast(Of ToolStripItem)
+                            For Each tag In abrs.Concat({"quit"})
+                                menu.ShowDropDown()
+                                Dim item = items.First(Function(i) tag.Equals(i.Tag))
+                                Dim at = New MouseEventArgs(MouseButtons.Left, 1, item.Bounds.X + 5, item.Bounds.Y + 5, 0)
+                                For Each name In {"OnMouseMove", "OnMouseDown", "OnMouseUp"}
+                                    GetType(ToolStrip).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(menu.DropDown, {at})
+                                Next
                             Next
-                            MouseDown(items.First(Function(i) "quit".Equals(i.Tag)))
                         End Sub)
-    End Sub
-
-    Private Sub MouseDown(item As ToolStripItem)
-        GetType(ToolStripItem).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(item, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
     End Sub
 
     ''' <summary>
