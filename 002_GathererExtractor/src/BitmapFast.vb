@@ -31,8 +31,9 @@ Public Class BitmapFast
         Else
             'chargement de l'image
             Using file_reader As Stream = File.OpenRead(file_path)
-                Dim file_image As Image = Image.FromStream(file_reader)
-                img = CType(file_image, Bitmap)
+                Using file_image As Image = Image.FromStream(file_reader)
+                    img = New Bitmap(file_image)
+                End Using
                 Me.i_Width = img.Width
                 Me.i_Height = img.Height
             End Using
@@ -75,7 +76,7 @@ Public Class BitmapFast
     End Sub
 
     ''' <summary>
-    ''' Byte 0 is read as red, 1 as green, 2 as blue and 3 as alpha. Setpixel writes the same order,
+    ''' Byte 0 is read as blue, 1 as green, 2 as red and 3 as alpha. Setpixel writes the same order,
     ''' so the pair round-trips. Offset example: x=2, y=1, width 10 gives 2*4+1*40 = 48. Coordinates
     ''' are not checked.
     ''' </summary>
@@ -85,14 +86,14 @@ Public Class BitmapFast
         r = b((x * 4) + 1 + y * (Me.i_Width * 4))
         g = b((x * 4) + 2 + y * (Me.i_Width * 4))
         bb = b((x * 4) + 3 + y * (Me.i_Width * 4))
-        Return Color.FromArgb(bb, a, r, g)
+        Return Color.FromArgb(bb, g, r, a)
     End Function
 
     Public Sub Setpixel(ByVal x As Integer, ByVal y As Integer, ByVal color As Color)
         Dim r, g, a, bb As Byte
-        a = color.R
+        a = color.B
         r = color.G
-        g = color.B
+        g = color.R
         bb = color.A
         b(x * 4 + y * (Me.i_Width * 4)) = a
         b((x * 4) + 1 + y * (Me.i_Width * 4)) = r
@@ -104,9 +105,9 @@ Public Class BitmapFast
     ''' </summary>
     Public Sub SetpixelAlpha40(ByVal x As Integer, ByVal y As Integer, ByVal color As Color)
         Dim r, g, a, bb As Byte
-        a = CType(color.R * 1, Byte)
+        a = CType(color.B * 1, Byte)
         r = CType(color.G * 1, Byte)
-        g = CType(color.B * 1, Byte)
+        g = CType(color.R * 1, Byte)
         bb = CType(color.A * 0.4, Byte)
         b(x * 4 + y * (Me.i_Width * 4)) = a
         b((x * 4) + 1 + y * (Me.i_Width * 4)) = r
@@ -118,9 +119,9 @@ Public Class BitmapFast
     ''' </summary>
     Public Sub SetpixelAlpha75(ByVal x As Integer, ByVal y As Integer, ByVal color As Color)
         Dim r, g, a, bb As Byte
-        a = CType(color.R * 1, Byte)
+        a = CType(color.B * 1, Byte)
         r = CType(color.G * 1, Byte)
-        g = CType(color.B * 1, Byte)
+        g = CType(color.R * 1, Byte)
         bb = CType(color.A * 0.75, Byte)
         b(x * 4 + y * (Me.i_Width * 4)) = a
         b((x * 4) + 1 + y * (Me.i_Width * 4)) = r
@@ -180,11 +181,14 @@ Public Class BitmapFast
         Dim img As Bitmap = Nothing
         img = New Bitmap(i_Width, i_Height, PixelFormat.Format32bppArgb)
         rectangle = New Rectangle(0, 0, img.Width, img.Height)
-        bmData = img.LockBits(rectangle, ImageLockMode.ReadOnly, PixelFormat.Format32bppArgb)
+        bmData = img.LockBits(rectangle, ImageLockMode.WriteOnly, PixelFormat.Format32bppArgb)
         Marshal.Copy(Me.b, 0, bmData.Scan0, Me.b.Length - 1)
         img.UnlockBits(bmData)
-        img.Save(filename, Format)
-        img.Dispose()
+        Try
+            img.Save(filename, Format)
+        Finally
+            img.Dispose()
+        End Try
         img = Nothing
     End Sub
 
@@ -197,7 +201,7 @@ Public Class BitmapFast
         Dim rectangle As Rectangle
         Dim img As New Bitmap(i_Width, i_Height, PixelFormat.Format32bppArgb)
         rectangle = New Rectangle(0, 0, img.Width, img.Height)
-        bmData = img.LockBits(rectangle, ImageLockMode.ReadOnly, PixelFormat.Format32bppArgb)
+        bmData = img.LockBits(rectangle, ImageLockMode.WriteOnly, PixelFormat.Format32bppArgb)
         Marshal.Copy(Me.b, 0, bmData.Scan0, Me.b.Length - 1)
         img.UnlockBits(bmData)
         Return img
