@@ -58,6 +58,12 @@ Public Class CustomToolStripMenuItem
             e.Graphics.DrawImage(Me.Image, 5, 1, 20, 20)
         End If
 
+        txtBrush.Dispose()
+        txtSelectedBrush.Dispose()
+        bgSelectedBrush.Dispose()
+        bgSelectedCheckBrush.Dispose()
+        bgBrush.Dispose()
+
     End Sub
 
 End Class
