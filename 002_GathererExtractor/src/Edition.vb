@@ -294,9 +294,10 @@ Public Class Edition
             Next
             FileClose(1)
         Catch ex As Exception
-            ' After this message the method still runs the updates below and closes the form.
+            ' After this message the method stops and the form stays open with its edits.
             MsgBox("You have no permission to write files. " & vbCr & "Please make sure you run " & SoftwareName & " as administrator.")
             FileClose(1)
+            Exit Sub
         End Try
 
         FenetrePrincipale.Check_fully_info()
@@ -312,7 +313,7 @@ Public Class Edition
 
         Dim Edition_gatherer_list = DataColumnToArray(FenetrePrincipale.MasterBaseDataSet.Tables("set"), "name_gatherer")
         For c = 0 To AvailableFormatCode.Length - 1
-            For l = 0 To FormatDataSet(c).Tables("set").Rows.Count - 1
+            For l = 0 To FormatDataSet(c).Tables("setlist_in_format").Rows.Count - 1
                 ' Each format's set list is keyed by Gatherer name, which is read-only in the
                 ' grid, so the display name is refreshed from it.
                 If Not String.IsNullOrEmpty(FormatDataSet(c).Tables("setlist_in_format").Rows(l)("set_name_gatherer")) Then
@@ -344,9 +345,11 @@ Public Class Edition
                     If i > -1 Then
                         Dim edition_name_in_gatherer = EditionNameGathererOld(i)
                         Dim j As Integer = Array.IndexOf(Edition_gatherer_list, edition_name_in_gatherer)
-                        ' Replace works on the whole line, so every occurrence of the old name in
-                        ' it changes, not only field k.
-                        line = Replace(line, linesplit(k), FenetrePrincipale.MasterBaseDataSet.Tables("set").Rows(j)("name"))
+                        ' Only field k changes; the line is rebuilt from its fields.
+                        If j > -1 Then
+                            linesplit(k) = FenetrePrincipale.MasterBaseDataSet.Tables("set").Rows(j)("name")
+                            line = Join(linesplit, " // ")
+                        End If
                     End If
                 Next
                 Print(2, line)
