@@ -1134,7 +1134,7 @@ Module Extract_Fct
                     ' first link without the SwitchImage ending.
                     P1 = InStr(P2, Logs, t_C1, vbTextCompare) + Len(t_C1)
                     P2 = InStr(P1, Logs, t_C2, vbTextCompare)
-                    nbr_char = P2 - P1
+                    If P1 > Len(t_C1) Then nbr_char = P2 - P1 Else nbr_char = 0
                     If nbr_char > 0 Then
                         ChaineVar_withlink = Mid(Logs, P1, nbr_char)
                         ' The card's own id is skipped. Other ids are kept in page order,
@@ -1374,10 +1374,10 @@ Module Extract_Fct
                     TempRow("flavor_" & lang) = Get_prop_API_Scryfall(Logs, "flavor_text", 1)
                 Else
                     Dim Chainevide As String = " // "
-                    TempRow("name_" & lang) = TempRow("name_" & lang) + Chainevide + Get_prop_API_Scryfall(Logs, "printed_name", 1)
-                    TempRow("type_" & lang) = TempRow("type_" & lang) + Chainevide + Get_prop_API_Scryfall(Logs, "printed_type_line", 1)
-                    TempRow("ability_" & lang) = TempRow("ability_" & lang) + Chainevide + Get_prop_API_Scryfall(Logs, "printed_text", 1)
-                    TempRow("flavor_" & lang) = TempRow("flavor_" & lang) + Chainevide + Get_prop_API_Scryfall(Logs, "flavor_text", 1)
+                    TempRow("name_" & lang) = TempRow("name_" & lang) + Chainevide + Get_prop_API_Scryfall(logs_double_faced, "printed_name", 1)
+                    TempRow("type_" & lang) = TempRow("type_" & lang) + Chainevide + Get_prop_API_Scryfall(logs_double_faced, "printed_type_line", 1)
+                    TempRow("ability_" & lang) = TempRow("ability_" & lang) + Chainevide + Get_prop_API_Scryfall(logs_double_faced, "printed_text", 1)
+                    TempRow("flavor_" & lang) = TempRow("flavor_" & lang) + Chainevide + Get_prop_API_Scryfall(logs_double_faced, "flavor_text", 1)
                     ' Only type, flavor and ability are cleared when they hold just the separator.
                     ' The joined name is kept as is.
                     For Each aspectString As String In {"type_" & lang, "flavor_" & lang, "ability_" & lang}
