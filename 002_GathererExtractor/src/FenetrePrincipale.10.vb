@@ -496,6 +496,8 @@ Partial Public Class FenetrePrincipale
             End If
 
             objStream.SaveToFile(sauv_dlg.FileName)
+            objStream.Close()
+            objStream = Nothing
 
             Cursor.Current = Cursors.Default
 
