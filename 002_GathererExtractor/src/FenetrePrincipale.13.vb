@@ -90,7 +90,7 @@ Partial Public Class FenetrePrincipale
             FileGuid = Guid.NewGuid
             ' A new set id is generated on each export, so exporting the same set twice gives two
             ' different ids.
-            Line = "<set name=""" & Ed_name & """ id=""" & UCase(FileGuid.ToString) & """ gameId=""" & Options_OCTGN_gameID.Value & """ gameVersion=""" & Options_OCTGN_gameVersion.Value & """ version=""" & Options_OCTGN_Version.Value & """>"
+            Line = "<set name=""" & System.Security.SecurityElement.Escape(Ed_name) & """ id=""" & UCase(FileGuid.ToString) & """ gameId=""" & Options_OCTGN_gameID.Value & """ gameVersion=""" & Options_OCTGN_gameVersion.Value & """ version=""" & Options_OCTGN_Version.Value & """>"
             F_Stream.WriteText(Line & vbCr)
 
             Line = "<?xml version=""1.0"" encoding=""utf-8""?>"
@@ -294,6 +294,8 @@ Partial Public Class FenetrePrincipale
             ' The relationships file is named after the set file plus ".rels", so every set writes
             ' a matching pair.
             F_StreamRelation.SaveToFile(CardsPath & ".rels")
+            F_Stream.Close()
+            F_StreamRelation.Close()
         Next ' i pour chaque édition
         ' The wait cursor set inside the loop is only reset after all sets are written.
         System.Windows.Forms.Cursor.Current = Cursors.Default
