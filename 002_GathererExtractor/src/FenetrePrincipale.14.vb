@@ -148,6 +148,7 @@ Partial Public Class FenetrePrincipale
         ' ADODB.Stream is used so the text can be written as UTF-8 and saved in one step.
         Dim fm As Object = CreateObject("ADODB.Stream")
         fm.Open()
+        Try
 
         fm.Position = 0
         fm.Charset = "UTF-8"
@@ -189,6 +190,9 @@ Partial Public Class FenetrePrincipale
             My.Computer.FileSystem.DeleteFile(path)
         End If
         fm.SaveToFile(path)
+        Finally
+            fm.Close()
+        End Try
         Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub
 
