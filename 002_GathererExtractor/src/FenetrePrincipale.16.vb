@@ -57,6 +57,7 @@ Partial Public Class FenetrePrincipale
             ' The converted copy replaces the shown picture, and that picture is what gets saved
             ' below.
             PictureBoxCarte.Image = cln
+            bmp.Dispose()
         End If
 
         If _status = 0 Then
