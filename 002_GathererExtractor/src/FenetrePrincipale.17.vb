@@ -40,18 +40,28 @@ Partial Public Class FenetrePrincipale
             ' Second candidate: the by-id address with "?format=image", which the Scryfall API
             ' answers with the card image itself.
             URL_Good_3 = Replace(URL_scryfall_card_by_id, "[card_id]", Temp_Value_13) & "?format=image"
+            ' Set code and number from the tables, for the set/number and name-search fallbacks.
+            If Not IsDBNull(MasterBaseDataSet.Tables("card").Rows(ii).Item("number")) Then
+               Dim Index_d As Integer = Array.IndexOf(DataColumnToArray(MasterBaseDataSet.Tables("set"), "name_gatherer"), MasterBaseDataSet.Tables("card").Rows(ii).Item("set"))
+               If Index_d > -1 Then
+                  Temp_Value_6(0) = LCase(MasterBaseDataSet.Tables("set").Rows(Index_d).Item("code_official"))
+                  Temp_Value_6(1) = MasterBaseDataSet.Tables("card").Rows(ii).Item("number")
+               End If
+            End If
          ElseIf Not IsDBNull(MasterBaseDataSet.Tables("card").Rows(ii).Item("number")) Then
             Dim Temp_Value_23(-1) As String
             Temp_Value_23 = DataColumnToArray(MasterBaseDataSet.Tables("set"), "name_gatherer")
-            ' Array.IndexOf returns -1 for an unknown set name, and Rows(-1) then raises. No Try
-            ' encloses this part, so the exception leaves the sub without setting _status.
+            ' Array.IndexOf returns -1 for an unknown set name; the addresses then stay empty and
+            ' the fallbacks below decide _status.
             Dim Index_b As Integer = Array.IndexOf(Temp_Value_23, MasterBaseDataSet.Tables("card").Rows(ii).Item("set"))
-            Temp_Value_6(0) = LCase(MasterBaseDataSet.Tables("set").Rows(Index_b).Item("code_official"))
-            Temp_Value_6(1) = MasterBaseDataSet.Tables("card").Rows(ii).Item("number")
-            URL_Good = Replace(Replace(URL_scryfall_card, "[card_number]", Temp_Value_6(1)), "[scryfall_setcode]", LCase(Temp_Value_6(0)))
-            Temp_Value_5 = CodeSourceDirect(URL_Good)
-            Thread.Sleep(Scryfall_delay)
-            URL_Good_2 = Scan_link(Temp_Value_5, MasterBaseDataSet.Tables("card").Rows(ii).Item("name"), URL_scryfall_card)
+            If Index_b > -1 Then
+               Temp_Value_6(0) = LCase(MasterBaseDataSet.Tables("set").Rows(Index_b).Item("code_official"))
+               Temp_Value_6(1) = MasterBaseDataSet.Tables("card").Rows(ii).Item("number")
+               URL_Good = Replace(Replace(URL_scryfall_card, "[card_number]", Temp_Value_6(1)), "[scryfall_setcode]", LCase(Temp_Value_6(0)))
+               Temp_Value_5 = CodeSourceDirect(URL_Good)
+               Thread.Sleep(Scryfall_delay)
+               URL_Good_2 = Scan_link(Temp_Value_5, MasterBaseDataSet.Tables("card").Rows(ii).Item("name"), URL_scryfall_card)
+            End If
          End If
       End If
       If Options_Scan_Type.Value = "Original" Then
