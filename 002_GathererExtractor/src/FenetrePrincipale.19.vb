@@ -49,7 +49,7 @@ Partial Public Class FenetrePrincipale
         ' from : http://stackoverflow.com/questions/26561163/detect-color-using-static-values-vb-net
         couleurFond = Img1.Getpixel(offsetImg.Width, offsetImg.Height)
 
-        Do While True
+        Do While offsetImg.Height < Img1.Height
             CouleurIndex = Img1.Getpixel(offsetImg.Width, offsetImg.Height)
             If ((CInt(CouleurIndex.R) - couleurFond.R) ^ 2 < seuilcouleur) And ((CInt(CouleurIndex.G) - couleurFond.G) ^ 2 < seuilcouleur) And ((CInt(CouleurIndex.B) - couleurFond.B) ^ 2 < seuilcouleur) Then
                 offsetImg.Height = offsetImg.Height + 1
@@ -59,7 +59,7 @@ Partial Public Class FenetrePrincipale
         Loop
 
         ' The side margin is measured from the right edge inward, then applied to both sides.
-        Do While True
+        Do While offsetImgBlackBorder.Width < largeurOri
             CouleurIndex = Img1.Getpixel(largeurOri - offsetImgBlackBorder.Width, offsetImgBlackBorder.Height)
             If ((CInt(CouleurIndex.R) - couleurFond.R) ^ 2 < seuilcouleur) And ((CInt(CouleurIndex.G) - couleurFond.G) ^ 2 < seuilcouleur) And ((CInt(CouleurIndex.B) - couleurFond.B) ^ 2 < seuilcouleur) Then
                 offsetImgBlackBorder.Width = offsetImgBlackBorder.Width + 1
@@ -392,7 +392,9 @@ Partial Public Class FenetrePrincipale
                     filestream = File.OpenRead(ImageFileName)
 
                     Try
-                        ImagePop = Image.FromStream(filestream)
+                        Using tempImage As Image = Image.FromStream(filestream)
+                            ImagePop = New Bitmap(tempImage)
+                        End Using
                     Finally
                         If filestream IsNot Nothing Then
                             filestream.Dispose()
