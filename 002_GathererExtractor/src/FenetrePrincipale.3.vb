@@ -133,8 +133,11 @@ Partial Public Class FenetrePrincipale
                 FormatDataSet(FormatDataSet.Length - 1) = New DataSet()
 
                 ' on importe les données XML
-                FormatDataSet(FormatDataSet.Length - 1).ReadXml(reader)
-                reader.Close()
+                Try
+                    FormatDataSet(FormatDataSet.Length - 1).ReadXml(reader)
+                Finally
+                    reader.Close()
+                End Try
 
                 ' on créé une nouvelle table pour le dataset
                 FormatDataSet(FormatDataSet.Length - 1).Tables.Add("setlist_in_format")
