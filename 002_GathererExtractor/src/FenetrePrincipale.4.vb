@@ -174,6 +174,7 @@ Partial Public Class FenetrePrincipale
         PosStart = InStr(1, URL_source, strStartDate, 1) + Len(strStartDate)
         PosEnd = InStr(PosStart, URL_source, strEndDate, 1)
         longueur = PosEnd - PosStart ' Longueur du reccourci chaine de caractère
+        If InStr(1, URL_source, strStartDate, 1) = 0 Then longueur = 0
 
         If longueur > 0 Then
             Online_SoftwareVersion = Mid(URL_source, PosStart, longueur)
@@ -187,6 +188,7 @@ Partial Public Class FenetrePrincipale
         PosStart = InStr(1, URL_source, strStartDate, 1) + Len(strStartDate)
         PosEnd = InStr(PosStart, URL_source, strEndDate, 1)
         longueur = PosEnd - PosStart ' Longueur du reccourci chaine de caractère
+        If InStr(1, URL_source, strStartDate, 1) = 0 Then longueur = 0
         If longueur > 0 Then
             Online_SoftwareRelease = Mid(URL_source, PosStart, longueur)
         Else
@@ -215,6 +217,11 @@ Partial Public Class FenetrePrincipale
     End Function
 
     Private Sub BWkCheckupdates_RunWorkerCompleted(ByVal sender As Object, ByVal e As RunWorkerCompletedEventArgs) Handles BGW_UpdateSoftware.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            LabelInfo.Text = e.Error.Message
+            MenuStrip_FenetrePrincipale.Enabled = True
+            Exit Sub
+        End If
         If Online_IsUpdated Then
             Dim UpdateM As MsgBoxResult = MsgBox(Lbl_LT(10, 11) & vbCr & Lbl_LT(10, 12) & " " & SoftwareVersion & " (" & SoftwareRelease & ")" & vbCr & Lbl_LT(10, 13) & " " & Online_SoftwareVersion & " (" & Online_SoftwareRelease & ")" & vbCr & vbCr & Lbl_LT(10, 14), MsgBoxStyle.OkCancel)
             If UpdateM = MsgBoxResult.Ok Then
@@ -348,6 +355,13 @@ Partial Public Class FenetrePrincipale
     End Sub
 
     Private Sub BWkConnext_RunWorkerCompleted(ByVal sender As Object, ByVal e As RunWorkerCompletedEventArgs) Handles BGW_Connect.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            Disconnect_Sources()
+            LabelInfo.Text = e.Error.Message
+            ToolStripButton_Connect.Enabled = True
+            MenuStrip_FenetrePrincipale.Enabled = True
+            Exit Sub
+        End If
         ProgressBar_Total.Value = 100
         Me.Refresh()
         LabelInfo.Text = Lbl_LT(4, 4)
@@ -371,7 +385,7 @@ Partial Public Class FenetrePrincipale
         Dim i_id As Integer
 
         For i = 0 To AvailableFormatCode.Length - 1
-            For j = 0 To FormatDataSet(i).Tables("set").Rows.Count - 1
+            For j = 0 To FormatDataSet(i).Tables("setlist_in_format").Rows.Count - 1
                 If Not String.IsNullOrEmpty(FormatDataSet(i).Tables("setlist_in_format").Rows(j).Item("set_name_gatherer")) Then
                     ' The array position is used as a row index into the set table, so the array
                     ' must keep the table's row order.
