@@ -22,6 +22,7 @@ Partial Public Class FenetrePrincipale
                 d = "<option value="""
                 f = "</option>"
                 Dim I1 As Integer = InStr(debut, Logs, d, CompareMethod.Text)
+                If I1 = 0 OrElse I1 > fin Then Exit While
                 Dim I2 As Integer = InStr(I1, Logs, f, CompareMethod.Text)
                 I1 = I1 + Len(d)
                 Dim len_temp As Integer = I2 - I1
@@ -264,7 +265,8 @@ Partial Public Class FenetrePrincipale
         ' and no temporary file is read or deleted.
         If _need_rescue = True Then
             sb = CodeSourceRescue(pageURL, info)
-        Else
+        ElseIf My.Computer.FileSystem.FileExists(SoftwareDirectory + "/LogsGatherer.txt") Then
+            ' An HTTP error status writes no file, and the page text stays empty.
 
             If Not String.IsNullOrWhiteSpace(info) Then
                 Invoke(New deleg2(AddressOf TraitementIOStreamReader), New Object() {info})
