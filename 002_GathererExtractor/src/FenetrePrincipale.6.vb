@@ -33,6 +33,7 @@ Partial Public Class FenetrePrincipale
         ' informed.
         If System.IO.File.Exists(SoftwareDirectory & "\data\Abreviations.cfg") = True Then
             FileOpen(10, SoftwareDirectory & "\data\Abreviations.cfg", OpenMode.Input)
+            Try
             Do While EOF(10) = False
                 ' Field order is 0 name, 1 code, 2 code_official, 3 code_magiccards, 4 date, 5
                 ' is_promo, 6 gatherer name. CBool on field 5 throws if the text is not a boolean.
@@ -54,7 +55,9 @@ Partial Public Class FenetrePrincipale
                 End If
 
             Loop
-            FileClose(10)
+            Finally
+                FileClose(10)
+            End Try
         End If
 
         ' CheckError
@@ -104,8 +107,9 @@ Partial Public Class FenetrePrincipale
 
     Private Sub PanelLine_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PanelLine.Paint
         Dim graphicsObj As Graphics = e.Graphics
-        Dim myPen As New Pen(Color.Silver, 1)
-        graphicsObj.DrawLine(myPen, 1, 1, PanelLine.Width, 1)
+        Using myPen As New Pen(Color.Silver, 1)
+            graphicsObj.DrawLine(myPen, 1, 1, PanelLine.Width, 1)
+        End Using
     End Sub
 
 #Region "ToolStripButtonEdition"
@@ -207,6 +211,7 @@ Partial Public Class FenetrePrincipale
 
     Private Sub DataGridView_Editions_CellToolTipTextNeeded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellToolTipTextNeededEventArgs) Handles DataGridView_Editions.CellToolTipTextNeeded
         ' A fully handled set gets the Lbl_LT(3, 9) label appended to its name.
+        If e.RowIndex < 0 Then Exit Sub
         If DataGridView_Editions.Item(DataGridView_Editions.Columns("fully_handled").Index, e.RowIndex).Value Then
             e.ToolTipText = DataGridView_Editions.Item(DataGridView_Editions.Columns("name").Index, e.RowIndex).Value + " (" + Lbl_LT(3, 9) + ")"
         Else
@@ -221,7 +226,11 @@ Partial Public Class FenetrePrincipale
         NameS = DataColumnToArray(MasterBaseDataSet.Tables("set"), "name")
 
         'Find index from the alias name (which SHOULD be unique !)
-        Compteur = Array.IndexOf(NameS, DataGridView_Editions.Item(DataGridView_Editions.Columns("name").Index, e.RowIndex).Value)
+        If e.RowIndex < 0 Then
+            Compteur = -1
+        Else
+            Compteur = Array.IndexOf(NameS, DataGridView_Editions.Item(DataGridView_Editions.Columns("name").Index, e.RowIndex).Value)
+        End If
 
         ' A click on any other cell toggles on mouse down, while the checkbox column toggles on
         ' mouse up. Each click therefore toggles once through exactly one of the two handlers.
@@ -238,7 +247,11 @@ Partial Public Class FenetrePrincipale
         NameS = DataColumnToArray(MasterBaseDataSet.Tables("set"), "name")
 
         'Find index from the alias name (which SHOULD be unique !)
-        Compteur = Array.IndexOf(NameS, DataGridView_Editions.Item(DataGridView_Editions.Columns("name").Index, e.RowIndex).Value)
+        If e.RowIndex < 0 Then
+            Compteur = -1
+        Else
+            Compteur = Array.IndexOf(NameS, DataGridView_Editions.Item(DataGridView_Editions.Columns("name").Index, e.RowIndex).Value)
+        End If
 
         If Compteur > -1 And e.ColumnIndex = DataGridView_Editions.Columns("selected").Index And Not DataGridView_Editions.Columns("selected").ReadOnly Then
             MasterBaseDataSet.Tables("set").Rows(Compteur).Item("selected") = (MasterBaseDataSet.Tables("set").Rows(Compteur).Item("selected") = False)
