@@ -207,7 +207,7 @@ Public Class PrettyTabControl
             If TabPages(i).ImageIndex > -1 Then
                 r = GetTabRect(i)
                 Using ImageIcon As System.Drawing.Bitmap = ImageList.Images(TabPages(i).ImageIndex)
-                    e.Graphics.DrawImage(ImageIcon, r.X + 2, r.Y + 2, ImageList.Images(TabPages(i).ImageIndex).Width, ImageList.Images(TabPages(i).ImageIndex).Height)
+                    e.Graphics.DrawImage(ImageIcon, r.X + 2, r.Y + 2, ImageIcon.Width, ImageIcon.Height)
                 End Using
             End If
 
@@ -219,6 +219,7 @@ Public Class PrettyTabControl
             Using textBrush As New SolidBrush(TabPages(i).ForeColor)
                 e.Graphics.DrawString(tabTitle, Me.Font, textBrush, r.X + 3, r.Y + 3, sf)
             End Using
+            sf.Dispose()
         Next
     End Sub
 
