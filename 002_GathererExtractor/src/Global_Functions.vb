@@ -508,14 +508,17 @@ Module Global_Functions
         Dim w As New WebClient()
         w.Headers.Add("User-Agent", "Mozilla/5.0")
         Dim str As String
+        Dim sr As StreamReader = Nothing
         Try
             ' The page is decoded as UTF-8 whatever charset the server declares.
-            Dim sr As StreamReader = New StreamReader(w.OpenRead(pageURL), System.Text.Encoding.UTF8)
+            sr = New StreamReader(w.OpenRead(pageURL), System.Text.Encoding.UTF8)
             str = sr.ReadToEnd()
             sr.Close()
             sr.Dispose()
             sr = Nothing
         Catch ex As Exception
+        Finally
+            If sr IsNot Nothing Then sr.Dispose()
         End Try
 
 
