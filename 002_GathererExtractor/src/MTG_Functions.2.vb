@@ -148,6 +148,7 @@ Partial Module MTG_Functions
         While InStr(retour, "<a href") > 0
             i = InStr(retour, "<a href")
             j = InStr(i, retour, ">")
+            If j = 0 Then j = Len(retour)
             Ch_A = Mid(retour, i, j - i + 1)
             ' Replace also removes every identical copy of this tag.
             retour = Replace(retour, Ch_A, "")
