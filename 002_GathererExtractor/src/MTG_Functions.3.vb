@@ -10,6 +10,7 @@ Partial Module MTG_Functions
         MTG_mana = ""
         capa_mana = ""
         add_E = False
+        Dim capa_full As String = LCase(capa)
 
         If Options_IncludeE.Value Then
             ' Checked before the loop, which trims capa down sentence by sentence.
@@ -74,9 +75,9 @@ Partial Module MTG_Functions
         If InStr(MTG_mana, "R") = 0 And InStr(LCase(type), "mountain") > 0 Then MTG_mana += "{R}"
         If InStr(MTG_mana, "B") = 0 And InStr(LCase(type), "swamp") > 0 Then MTG_mana += "{B}"
 
-        ' Runs on capa as the loop left it, so only text it did not consume is searched.
-        If InStr(LCase(capa), "add to your mana pool one mana of any color") > 0 Or InStr(LCase(capa), "player adds one mana to his or her mana pool of the same type") Or _
-           InStr(LCase(capa), "add one mana of the type") Or InStr(LCase(capa), "add to your mana pool one mana of any type") > 0 Then
+        ' Runs on the full ability text, as it was before the loop trimmed capa.
+        If InStr(capa_full, "add to your mana pool one mana of any color") > 0 Or InStr(capa_full, "player adds one mana to his or her mana pool of the same type") Or _
+           InStr(capa_full, "add one mana of the type") Or InStr(capa_full, "add to your mana pool one mana of any type") > 0 Then
             If InStr(MTG_mana, "Colorless") = 0 Then MTG_mana = "{W}{U}{B}{R}{G}" Else MTG_mana = "{W}{U}{B}{R}{G}Colorless"
         End If
 
