@@ -87,7 +87,7 @@ Partial Module MTG_Functions
                 If InStr(tempcolor, "{2G}") > 0 Then tempcolorcode += 1
                 If tempcolorcode > 1 Then
                     ' Checking for "(O" keeps a half from getting a second gold marker.
-                    If InStr(color_code, "(O") = 0 Then color_code &= " (O)"
+                    If InStr(Mid(color_code, InStrRev(color_code, "//") + 1), "(O") = 0 Then color_code &= " (O)"
                 End If
 
             End If
