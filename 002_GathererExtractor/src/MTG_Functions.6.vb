@@ -123,7 +123,7 @@ Partial Module MTG_Functions
             CorrectNumberAltered = "156"
         ElseIf IDtoAdd = "21792" Then
             CorrectNumberAltered = "157"
-        ElseIf IDtoAdd = "21799" Then
+        ElseIf IDtoAdd = "21796" Then
             CorrectNumberAltered = "162"
         ElseIf IDtoAdd = "21797" Then
             CorrectNumberAltered = "163"
