@@ -38,6 +38,8 @@ Partial Module MTG_Functions
         OCTGN_txt = Replace(OCTGN_txt, "{GU}", "{G/U}")
         OCTGN_txt = Replace(OCTGN_txt, "{WB}", "{W/B}")
         OCTGN_txt = Replace(OCTGN_txt, "{UR}", "{U/R}")
+        OCTGN_txt = Replace(OCTGN_txt, "{BG}", "{B/G}")
+        OCTGN_txt = Replace(OCTGN_txt, "{RW}", "{R/W}")
         OCTGN_txt = Replace(OCTGN_txt, "{2W}", "{2/W}")
         OCTGN_txt = Replace(OCTGN_txt, "{2U}", "{2/U}")
         OCTGN_txt = Replace(OCTGN_txt, "{2B}", "{2/B}")
@@ -63,13 +65,13 @@ Partial Module MTG_Functions
             OCTGN_txt = Replace(OCTGN_txt, compteur_negatif.ToString & ":", "[" & compteur_negatif.ToString & "]:")
         Next compteur_negatif
 
-        'paranthèsage sur la capa 0 
-        OCTGN_txt = Replace(OCTGN_txt, "0" & ":", "[0]" & ":")
-
         'paranthèsage sur chaque capa positive
         For compteur_positif = 1 To 20
             OCTGN_txt = Replace(OCTGN_txt, "+" & compteur_positif.ToString & ":", "[+" & compteur_positif.ToString & "]:")
         Next compteur_positif
+
+        'paranthèsage sur la capa 0 
+        OCTGN_txt = Replace(OCTGN_txt, "0" & ":", "[0]" & ":")
 
         ' X costs are bracketed here because the loops above only cover numbers.
         OCTGN_txt = Replace(OCTGN_txt, "+X:", "[+X]:")
@@ -239,7 +241,7 @@ Partial Module MTG_Functions
         Dim tmp As String
         'Définition des variables pour savoir que les espèces verbales (utile pour les capas qui sont sur plusieurs lignes et restent non-détectables pour le moment
         tmp = CapaRemplacee
-        CapaRemplacee = Replace(tmp, "Batallion " & Chr(151), OpIt & "Batallion" & FermIt & " " & Chr(151))
+        CapaRemplacee = Replace(tmp, "Battalion " & Chr(151), OpIt & "Battalion" & FermIt & " " & Chr(151))
         tmp = CapaRemplacee
         CapaRemplacee = Replace(tmp, "Bloodrush " & Chr(151), OpIt & "Bloodrush" & FermIt & " " & Chr(151))
         tmp = CapaRemplacee
@@ -283,7 +285,7 @@ Partial Module MTG_Functions
         tmp = CapaRemplacee
         CapaRemplacee = Replace(tmp, "Threshold " & Chr(151), OpIt & "Threshold" & FermIt & " " & Chr(151))
         tmp = CapaRemplacee
-        CapaRemplacee = Replace(tmp, "Will fo the Council " & Chr(151), OpIt & "Will fo the Council" & FermIt & " " & Chr(151))
+        CapaRemplacee = Replace(tmp, "Will of the council " & Chr(151), OpIt & "Will of the council" & FermIt & " " & Chr(151))
 
         ' A null or whitespace-only result is returned as an empty string.
         If String.IsNullOrWhiteSpace(CapaRemplacee) Then CapaRemplacee = ""
