@@ -407,9 +407,9 @@ Partial Public Class Options
             TextBox_Type2.Enabled = False
         End If
 
-        ' Unlike the first type's handler, index 1 does not count here. The label therefore
-        ' depends on which combo changed last.
-        If ComboBox_Type1.SelectedIndex >= 3 Or ComboBox_Type2.SelectedIndex >= 3 Then
+        ' Same test as in the first type's handler, so the label does not depend on which combo
+        ' changed last.
+        If ComboBox_Type1.SelectedIndex >= 3 Or ComboBox_Type1.SelectedIndex = 1 Or ComboBox_Type2.SelectedIndex >= 3 Or ComboBox_Type2.SelectedIndex = 1 Then
             Lbl_Advice1.Visible = True
         Else
             Lbl_Advice1.Visible = False
