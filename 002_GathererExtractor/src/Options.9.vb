@@ -191,6 +191,7 @@ Partial Public Class Options
 
             ' Open File
             FileOpen(1, SoftwareDirectory & "\data\BoosterPacks.cfg", OpenMode.Input)
+            Try
 
             While Not EOF(1)
 
@@ -240,7 +241,9 @@ Partial Public Class Options
 
             End While
 
-            FileClose(1)
+            Finally
+                FileClose(1)
+            End Try
 
         End If
 
@@ -579,6 +582,7 @@ Partial Public Class Options
             End If
         End If
 
+        If ComboBox_ExceptionSet.SelectedIndex = -1 Then Exit Sub
         Dim newrow As DataRow = DataSet_Exceptions.Tables("list").NewRow
         If CheckBox_NoBooster.Checked = False Then
 
