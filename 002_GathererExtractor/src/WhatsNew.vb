@@ -177,10 +177,10 @@ Public Class WhatsNew
         string2add += "\b v3.21 \b0 " & Chr(151) & "  March 2016 \par"
         string2add += Chr(151) & "  Fixed bug slowing down data extraction process \par"
         string2add += Chr(151) & "  Fixed bug preventing scan extraction from magiccards.info \par"
-        string2add += Chr(151) & "  Fixed minor bug in exporting database as a MWS list, concerning the new colorless mana symbol {C} in abilities. \par"
+        string2add += Chr(151) & "  Fixed minor bug in exporting database as a MWS list, concerning the new colorless mana symbol \{C\} in abilities. \par"
         string2add += "\par"
         string2add += "\b v3.20 \b0 " & Chr(151) & "  January 2016 \par"
-        string2add += Chr(151) & "  Added management of new colorless mana symbol {C} \par"
+        string2add += Chr(151) & "  Added management of new colorless mana symbol \{C\} \par"
         string2add += Chr(151) & "  Fixed minor bug in extracting prices when low or high prices are NA \par"
         string2add += Chr(151) & "  Fixed minor bug in extracting card number for sets absent from magiccards.info \par"
         string2add += Chr(151) & "  Fixed minor bug in extracting prices due to an update of magiccards.info \par"
@@ -412,5 +412,6 @@ Public Class WhatsNew
         Dim pen As New Pen(Color.Silver, 1)
 
         g.DrawLine(pen, 1, 1, PanelLine.Width, 1)
+        pen.Dispose()
     End Sub
 End Class
