@@ -82,6 +82,7 @@ Public Class Edition
 
         If IO.File.Exists(SoftwareDirectory & "\data\Abreviations.cfg") Then
             FileOpen(1, SoftwareDirectory & "\data\Abreviations.cfg", OpenMode.Input)
+            Try
             Do Until EOF(1)
                 Dim line = LineInput(1)
                 Dim linesplit As String() = Split(line, " // ")
@@ -116,7 +117,9 @@ Public Class Edition
                 Catch ex As Exception
                 End Try
             Loop
-            FileClose(1)
+            Finally
+                FileClose(1)
+            End Try
         End If
 
         For i = 0 To FenetrePrincipale.DataGridView_Editions.Rows.Count - 1
@@ -334,6 +337,7 @@ Public Class Edition
             ' The rewrite goes to a temporary file. The original is deleted and replaced only
             ' after both files are closed.
             FileOpen(2, SoftwareDirectory & "\data\BoosterPacks.cfg_tmp", OpenMode.Output)
+            Try
             Do Until EOF(1)
                 Dim line = LineInput(1)
                 Dim linesplit As String() = Split(line, " // ")
@@ -355,8 +359,10 @@ Public Class Edition
                 Print(2, line)
                 WriteLine(2)
             Loop
-            FileClose(1)
-            FileClose(2)
+            Finally
+                FileClose(1)
+                FileClose(2)
+            End Try
 
             My.Computer.FileSystem.DeleteFile(SoftwareDirectory & "\data\BoosterPacks.cfg")
             My.Computer.FileSystem.RenameFile(SoftwareDirectory & "\data\BoosterPacks.cfg_tmp", "BoosterPacks.cfg")

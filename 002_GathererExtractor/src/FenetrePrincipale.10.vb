@@ -220,6 +220,7 @@ Partial Public Class FenetrePrincipale
 
 
                 FileOpen(1, SoftwareDirectory & "\data\Abreviations.cfg", OpenMode.Input)
+                Try
 
                 ' This picks which code column (1 or 2) is matched against the card set_code and
                 ' then written. The same variable is reused later as the set loop counter.
@@ -264,7 +265,9 @@ Partial Public Class FenetrePrincipale
 
                 Loop
 
-                FileClose(1)
+                Finally
+                    FileClose(1)
+                End Try
 
             End If
 

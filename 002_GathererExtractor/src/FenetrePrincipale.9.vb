@@ -255,6 +255,7 @@ Partial Public Class FenetrePrincipale
                 'Remplir la table temp avec abreviation.cfg
                 If IO.File.Exists(SoftwareDirectory & "\data\Abreviations.cfg") Then
                     FileOpen(1, SoftwareDirectory & "\data\Abreviations.cfg", OpenMode.Input)
+                    Try
                     Dim TemporaryNber As Integer
                     TemporaryNber = 1
                     ' Field 1 or field 2 is used as the set code, depending on the official-code
@@ -285,7 +286,9 @@ Partial Public Class FenetrePrincipale
                             TempTabKC(TempTabKC.Length - 1) = StrTab(6)
                         End If
                     Loop
-                    FileClose(1)
+                    Finally
+                        FileClose(1)
+                    End Try
                 End If
 
                 ' One stream per kept set, indexed like TempTabEx. These files get only INSERT
