@@ -665,6 +665,7 @@ Partial Public Class FenetrePrincipale
                         ' existing file is deleted first. The same applies to the main file below.
                         If IO.File.Exists(CardID) Then My.Computer.FileSystem.DeleteFile(CardID)
                         backupX(i).SaveToFile(CardID)
+                        backupX(i).Close()
                     Next i
                 End If
 
@@ -672,6 +673,7 @@ Partial Public Class FenetrePrincipale
                 ' CREATE TABLE statements.
                 If IO.File.Exists(BackupFile.FileName) Then My.Computer.FileSystem.DeleteFile(BackupFile.FileName)
                 backup.SaveToFile(BackupFile.FileName)
+                backup.Close()
                 ' The wait cursor is reset only on this path. Cancelling either dialog never sets
                 ' it.
                 Cursor.Current = Cursors.Default
