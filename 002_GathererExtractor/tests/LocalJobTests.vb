@@ -448,6 +448,7 @@ Public Class LocalJobTests
     Public Sub EditionDialogFillsAMissingSetAndSaveRenamesAndInformsTheSets()
         ProgramRun.Connect()
         Dim saved = Snapshot()
+        Dim format = ProgramRun.OnUI(Function() FormatDataSet(0).Copy())
         Dim abbreviations = Path.Combine(DataDir, "Abreviations.cfg")
         Try
             Dim e = Open(Of Edition)(f.EditerToolStripMenuItem)
@@ -455,8 +456,18 @@ Public Class LocalJobTests
             e = Open(Of Edition)(f.ToolStripButton_Edition_EditAbr)
             ProgramRun.OnUI(Sub() e.Close())
 
+            Dim o = Open(Of Options)(f.OptionsToolStripMenuItem)
+            ProgramRun.OnUI(Sub()
+                                o.DataGridView_Options.CurrentCell = o.DataGridView_Options(2, o.DataGridView_Options.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("linked_panel").Value = "panel_legality").Index)
+                                o.ComboBox_availableformat.SelectedItem = "Open"
+                                o.DataGrid_SetsInFormat.CurrentCell = o.DataGrid_SetsInFormat(0, o.DataGrid_SetsInFormat.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells(0).Value = "Promo Sparks").Index)
+                            End Sub)
+            Press(o.ToolStripButton_Sets_Delete)
+            Press(o.Button_OK)
+            Closed(o)
+
             File.WriteAllLines(abbreviations, File.ReadAllLines(abbreviations).Where(Function(l) Not l.StartsWith("Ember Tides ")))
-            File.WriteAllText(Path.Combine(DataDir, "BoosterPacks.cfg"), "Promo Sparks // Promo Sparks // 1 // 0.125 // 1 // 0.875 // 3 // 10 // 1 // 4 // Azure Dawn // 0 //  // False //  // False // 0.00695 // " & vbCrLf)
+            File.WriteAllText(Path.Combine(DataDir, "BoosterPacks.cfg"), "Azure Dawn // Azure Dawn // 1 // 0.125 // 1 // 0.875 // 3 // 10 // 1 // 4 // Azure Dawn // 0 //  // False //  // False // 0.00695 // " & vbCrLf)
             ProgramRun.OnUI(Sub() f.Check_fully_info())
             Assert.True(ProgramRun.OnUI(Function() f.ToolStrip_Warning.Visible))
 
@@ -485,11 +496,13 @@ Public Class LocalJobTests
             Assert.Equal("Dawn of Azure", Sets().First(Function(s) s("name_gatherer") = "Azure Dawn")("name"))
             Assert.Equal("ETD", Sets().First(Function(s) s("name_gatherer") = "Ember Tides")("code"))
             Assert.Contains("// Dawn of Azure //", File.ReadAllText(Path.Combine(DataDir, "BoosterPacks.cfg")))
+            Assert.StartsWith("Azure Dawn // Azure Dawn // ", File.ReadAllText(Path.Combine(DataDir, "BoosterPacks.cfg")))
             Assert.Contains("<![CDATA[Dawn of Azure]]>", File.ReadAllText(Path.Combine(DataDir, "formats", "name", "open.xml")))
             Assert.False(ProgramRun.OnUI(Function() f.ToolStrip_Warning.Visible))
         Finally
             Restore(saved)
             ProgramRun.OnUI(Sub()
+                                FormatDataSet(0) = format
                                 f.Check_fully_info()
                                 Gatherer_Extractor.My.MyProject.Forms.Options.Update_BDD_Setcode()
                                 For Each r As DataRow In FormatDataSet(0).Tables("setlist_in_format").Rows

@@ -10,6 +10,7 @@ Public Class WebJobTests
         Dim names = ProgramRun.OnUI(Function() f.MasterBaseDataSet.Tables("set").Rows.Cast(Of DataRow).Select(Function(r) CStr(r("name_gatherer"))).ToArray())
         Assert.Contains("Azure Dawn", names)
         Assert.Contains("Promo Sparks", names)
+        Assert.DoesNotContain("Open", names)
         Assert.Equal(2, ProgramRun.OnUI(Function() f.Lbl_OnlineStatus_gatherer.Status))
         Assert.Equal(2, ProgramRun.OnUI(Function() f.Lbl_OnlineStatus_scryfall.Status))
         Assert.True(ProgramRun.OnUI(Function() f.FichierToolStripMenuItem.Enabled))
@@ -64,6 +65,7 @@ Public Class WebJobTests
         Assert.Equal("0.12", adept("pricing_USD"))
         Assert.Equal("1004", rows.First(Function(r) r("id") = "1003")("back_id"))
         Assert.Equal("#_What the moon shows, the hunter takes._#", rows.First(Function(r) r("id") = "1004")("flavor"))
+        Assert.Equal({"1", "2"}, rows.Where(Function(r) r("name") = "Island").Select(Function(r) CStr(r("variation"))).OrderBy(Function(v) v))
         Assert.True(rows.All(Function(r) r("fully_handled")))
         Assert.True(ProgramRun.OnUI(Function() f.MasterBaseDataSet.Tables("set").Rows.Cast(Of DataRow).First(Function(r) r("name") = "Azure Dawn")("fully_handled")))
     End Sub

@@ -27,8 +27,7 @@ Public Module Catalogue
             sb.Append("<option value=""").Append(name).Append(""">").Append(name).Append("</option>").Append(vbLf)
         Next
         sb.Append("</select></div>").Append(vbLf)
-        ' The program reads one option past the set list's end, so the next list starts with a blank one.
-        sb.Append("<p>Format:</p><div class=""style-select""><select name=""ctl00$ctl00$MainContent$Content$SearchControls$formatAddText"" id=""ctl00_ctl00_MainContent_Content_SearchControls_formatAddText""><option value=""""></option>").Append(vbLf)
+        sb.Append("<p>Format:</p><div class=""style-select""><select name=""ctl00$ctl00$MainContent$Content$SearchControls$formatAddText"" id=""ctl00_ctl00_MainContent_Content_SearchControls_formatAddText"">").Append(vbLf)
         sb.Append("<option value=""Open"">Open</option>").Append(vbLf)
         sb.Append("</select></div>").Append(vbLf)
         Return sb.Append(Foot).ToString()
@@ -114,8 +113,6 @@ Public Module Catalogue
             Next
             sb.Append("</table>").Append(vbLf)
         End If
-        ' One more detail link after the variation links ends the program's walk through them.
-        sb.Append("<div class=""row""><a id=""").Append(Ids).Append("printedLink"" href=""Details.aspx?multiverseid=").Append(id).Append("&amp;printed=").Append(If(printed, "false", "true")).Append(""">").Append(If(printed, "Oracle text", "Printed text")).Append("</a></div>").Append(vbLf)
         Return sb.Append(Foot).ToString()
     End Function
 
