@@ -81,52 +81,52 @@ Public Class BitmapFast
     ''' are not checked.
     ''' </summary>
     Public Function Getpixel(ByVal x As Integer, ByVal y As Integer) As Color
-        Dim r, g, a, bb As Byte
-        a = b(x * 4 + y * (Me.i_Width * 4))
-        r = b((x * 4) + 1 + y * (Me.i_Width * 4))
-        g = b((x * 4) + 2 + y * (Me.i_Width * 4))
-        bb = b((x * 4) + 3 + y * (Me.i_Width * 4))
-        Return Color.FromArgb(bb, g, r, a)
+        Dim red, green, blue, alpha As Byte
+        blue = b(x * 4 + y * (Me.i_Width * 4))
+        green = b((x * 4) + 1 + y * (Me.i_Width * 4))
+        red = b((x * 4) + 2 + y * (Me.i_Width * 4))
+        alpha = b((x * 4) + 3 + y * (Me.i_Width * 4))
+        Return Color.FromArgb(alpha, red, green, blue)
     End Function
 
     Public Sub Setpixel(ByVal x As Integer, ByVal y As Integer, ByVal color As Color)
-        Dim r, g, a, bb As Byte
-        a = color.B
-        r = color.G
-        g = color.R
-        bb = color.A
-        b(x * 4 + y * (Me.i_Width * 4)) = a
-        b((x * 4) + 1 + y * (Me.i_Width * 4)) = r
-        b((x * 4) + 2 + y * (Me.i_Width * 4)) = g
-        b((x * 4) + 3 + y * (Me.i_Width * 4)) = bb
+        Dim red, green, blue, alpha As Byte
+        blue = color.B
+        green = color.G
+        red = color.R
+        alpha = color.A
+        b(x * 4 + y * (Me.i_Width * 4)) = blue
+        b((x * 4) + 1 + y * (Me.i_Width * 4)) = green
+        b((x * 4) + 2 + y * (Me.i_Width * 4)) = red
+        b((x * 4) + 3 + y * (Me.i_Width * 4)) = alpha
     End Sub
     ''' <summary>
     ''' Writes the colour with its alpha cut to 40%, so 255 becomes 102.
     ''' </summary>
     Public Sub SetpixelAlpha40(ByVal x As Integer, ByVal y As Integer, ByVal color As Color)
-        Dim r, g, a, bb As Byte
-        a = CType(color.B * 1, Byte)
-        r = CType(color.G * 1, Byte)
-        g = CType(color.R * 1, Byte)
-        bb = CType(color.A * 0.4, Byte)
-        b(x * 4 + y * (Me.i_Width * 4)) = a
-        b((x * 4) + 1 + y * (Me.i_Width * 4)) = r
-        b((x * 4) + 2 + y * (Me.i_Width * 4)) = g
-        b((x * 4) + 3 + y * (Me.i_Width * 4)) = bb
+        Dim red, green, blue, alpha As Byte
+        blue = color.B
+        green = color.G
+        red = color.R
+        alpha = CType(color.A * 0.4, Byte)
+        b(x * 4 + y * (Me.i_Width * 4)) = blue
+        b((x * 4) + 1 + y * (Me.i_Width * 4)) = green
+        b((x * 4) + 2 + y * (Me.i_Width * 4)) = red
+        b((x * 4) + 3 + y * (Me.i_Width * 4)) = alpha
     End Sub
     ''' <summary>
     ''' Writes the colour with its alpha cut to 75%: 255*0.75 = 191.25, stored as 191.
     ''' </summary>
     Public Sub SetpixelAlpha75(ByVal x As Integer, ByVal y As Integer, ByVal color As Color)
-        Dim r, g, a, bb As Byte
-        a = CType(color.B * 1, Byte)
-        r = CType(color.G * 1, Byte)
-        g = CType(color.R * 1, Byte)
-        bb = CType(color.A * 0.75, Byte)
-        b(x * 4 + y * (Me.i_Width * 4)) = a
-        b((x * 4) + 1 + y * (Me.i_Width * 4)) = r
-        b((x * 4) + 2 + y * (Me.i_Width * 4)) = g
-        b((x * 4) + 3 + y * (Me.i_Width * 4)) = bb
+        Dim red, green, blue, alpha As Byte
+        blue = color.B
+        green = color.G
+        red = color.R
+        alpha = CType(color.A * 0.75, Byte)
+        b(x * 4 + y * (Me.i_Width * 4)) = blue
+        b((x * 4) + 1 + y * (Me.i_Width * 4)) = green
+        b((x * 4) + 2 + y * (Me.i_Width * 4)) = red
+        b((x * 4) + 3 + y * (Me.i_Width * 4)) = alpha
     End Sub
 
     ''' <summary>
