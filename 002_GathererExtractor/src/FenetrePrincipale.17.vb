@@ -15,52 +15,52 @@ Partial Public Class FenetrePrincipale
    Private Sub AffichageImage_Scryfall(ii As Integer) ' Affichage image pour scryfall
       Dim URL_Good_2 As String = ""
       Dim URL_Good_3 As String = ""
-      Dim Temp_Value_6(2) As String
+      Dim SetCode_Number(2) As String
       ' Non-numeric ids starting with "SF-" carry the set code and number as "SF-<set>_<number>".
       ' For example "SF-abc_12" gives set "abc" with number "12" for the first address, and "12a"
-      ' for the second. The id must contain an underscore, otherwise Temp_Value_6(1) does not
+      ' for the second. The id must contain an underscore, otherwise SetCode_Number(1) does not
       ' exist.
       If Not IsNumeric(MasterBaseDataSet.Tables("card").Rows(ii).Item("id")) And (InStr(MasterBaseDataSet.Tables("card").Rows(ii).Item("id"), "SF-") > 0) Then
-         Temp_Value_6 = Split(Replace(MasterBaseDataSet.Tables("card").Rows(ii).Item("id"), "SF-", ""), "_")
-         URL_Good_2 = Replace(Replace(URL_scryfall_scan, "[card_number]", Temp_Value_6(1)), "[scryfall_setcode]", LCase(Temp_Value_6(0)))
-         URL_Good_3 = Replace(Replace(URL_scryfall_scan, "[card_number]", Temp_Value_6(1) & "a"), "[scryfall_setcode]", LCase(Temp_Value_6(0)))
+         SetCode_Number = Split(Replace(MasterBaseDataSet.Tables("card").Rows(ii).Item("id"), "SF-", ""), "_")
+         URL_Good_2 = Replace(Replace(URL_scryfall_scan, "[card_number]", SetCode_Number(1)), "[scryfall_setcode]", LCase(SetCode_Number(0)))
+         URL_Good_3 = Replace(Replace(URL_scryfall_scan, "[card_number]", SetCode_Number(1) & "a"), "[scryfall_setcode]", LCase(SetCode_Number(0)))
       Else
-         Dim Temp_Value_13 As Integer = Val(MasterBaseDataSet.Tables("card").Rows(ii).Item("id"))
-         If Temp_Value_13 = 247125 Then
-            Temp_Value_13 = 247122
+         Dim Card_ID As Integer = Val(MasterBaseDataSet.Tables("card").Rows(ii).Item("id"))
+         If Card_ID = 247125 Then
+            Card_ID = 247122
          End If
-         Dim URL_Good As String = Replace(URL_scryfall_card_by_id, "[card_id]", Temp_Value_13)
-         Dim Temp_Value_5 As String = CodeSourceDirect(URL_Good)
+         Dim URL_Good As String = Replace(URL_scryfall_card_by_id, "[card_id]", Card_ID)
+         Dim Card_Page As String = CodeSourceDirect(URL_Good)
          ' Every request to the service is followed by this pause, whether or not it succeeded.
          Thread.Sleep(Scryfall_delay)
          ' Any response other than this marker text is handed to Scan_link, which picks the image
          ' address out of it.
-         If Not Temp_Value_5 = "!! NOT FOUND !!" Then
-            URL_Good_2 = Scan_link(Temp_Value_5, MasterBaseDataSet.Tables("card").Rows(ii).Item("name"), URL_scryfall_card)
+         If Not Card_Page = "!! NOT FOUND !!" Then
+            URL_Good_2 = Scan_link(Card_Page, MasterBaseDataSet.Tables("card").Rows(ii).Item("name"), URL_scryfall_card)
             ' Second candidate: the by-id address with "?format=image", which the Scryfall API
             ' answers with the card image itself.
-            URL_Good_3 = Replace(URL_scryfall_card_by_id, "[card_id]", Temp_Value_13) & "?format=image"
+            URL_Good_3 = Replace(URL_scryfall_card_by_id, "[card_id]", Card_ID) & "?format=image"
             ' Set code and number from the tables, for the set/number and name-search fallbacks.
             If Not IsDBNull(MasterBaseDataSet.Tables("card").Rows(ii).Item("number")) Then
                Dim Index_d As Integer = Array.IndexOf(DataColumnToArray(MasterBaseDataSet.Tables("set"), "name_gatherer"), MasterBaseDataSet.Tables("card").Rows(ii).Item("set"))
                If Index_d > -1 Then
-                  Temp_Value_6(0) = LCase(MasterBaseDataSet.Tables("set").Rows(Index_d).Item("code_official"))
-                  Temp_Value_6(1) = MasterBaseDataSet.Tables("card").Rows(ii).Item("number")
+                  SetCode_Number(0) = LCase(MasterBaseDataSet.Tables("set").Rows(Index_d).Item("code_official"))
+                  SetCode_Number(1) = MasterBaseDataSet.Tables("card").Rows(ii).Item("number")
                End If
             End If
          ElseIf Not IsDBNull(MasterBaseDataSet.Tables("card").Rows(ii).Item("number")) Then
-            Dim Temp_Value_23(-1) As String
-            Temp_Value_23 = DataColumnToArray(MasterBaseDataSet.Tables("set"), "name_gatherer")
+            Dim Set_Names_Gatherer(-1) As String
+            Set_Names_Gatherer = DataColumnToArray(MasterBaseDataSet.Tables("set"), "name_gatherer")
             ' Array.IndexOf returns -1 for an unknown set name; the addresses then stay empty and
             ' the fallbacks below decide _status.
-            Dim Index_b As Integer = Array.IndexOf(Temp_Value_23, MasterBaseDataSet.Tables("card").Rows(ii).Item("set"))
+            Dim Index_b As Integer = Array.IndexOf(Set_Names_Gatherer, MasterBaseDataSet.Tables("card").Rows(ii).Item("set"))
             If Index_b > -1 Then
-               Temp_Value_6(0) = LCase(MasterBaseDataSet.Tables("set").Rows(Index_b).Item("code_official"))
-               Temp_Value_6(1) = MasterBaseDataSet.Tables("card").Rows(ii).Item("number")
-               URL_Good = Replace(Replace(URL_scryfall_card, "[card_number]", Temp_Value_6(1)), "[scryfall_setcode]", LCase(Temp_Value_6(0)))
-               Temp_Value_5 = CodeSourceDirect(URL_Good)
+               SetCode_Number(0) = LCase(MasterBaseDataSet.Tables("set").Rows(Index_b).Item("code_official"))
+               SetCode_Number(1) = MasterBaseDataSet.Tables("card").Rows(ii).Item("number")
+               URL_Good = Replace(Replace(URL_scryfall_card, "[card_number]", SetCode_Number(1)), "[scryfall_setcode]", LCase(SetCode_Number(0)))
+               Card_Page = CodeSourceDirect(URL_Good)
                Thread.Sleep(Scryfall_delay)
-               URL_Good_2 = Scan_link(Temp_Value_5, MasterBaseDataSet.Tables("card").Rows(ii).Item("name"), URL_scryfall_card)
+               URL_Good_2 = Scan_link(Card_Page, MasterBaseDataSet.Tables("card").Rows(ii).Item("name"), URL_scryfall_card)
             End If
          End If
       End If
@@ -85,19 +85,19 @@ Partial Public Class FenetrePrincipale
                      Bmp_Final = CodeSourceSpecialPicture(Replace(Replace(Replace(URL_Good_3, "sa", "as"), "sb", "bs"), "ba", "ab"), "")
                   Catch ex4 As Exception
                      Try
-                        Dim URL_2_1 As String = Replace(Replace(URL_scryfall_card, "[card_number]", Temp_Value_6(1)), "[scryfall_setcode]", LCase(Temp_Value_6(0)))
-                        Dim Temp_Value_8 As String = CodeSourceDirect(URL_2_1)
+                        Dim URL_2_1 As String = Replace(Replace(URL_scryfall_card, "[card_number]", SetCode_Number(1)), "[scryfall_setcode]", LCase(SetCode_Number(0)))
+                        Dim Card_Page_Set_Number As String = CodeSourceDirect(URL_2_1)
                         Thread.Sleep(Scryfall_delay)
-                        URL_Good_3 = Scan_link(Temp_Value_8, MasterBaseDataSet.Tables("card").Rows(ii).Item("name"), URL_scryfall_card)
+                        URL_Good_3 = Scan_link(Card_Page_Set_Number, MasterBaseDataSet.Tables("card").Rows(ii).Item("name"), URL_scryfall_card)
                         Bmp_Final = CodeSourceSpecialPicture(URL_Good_3, "")
                      Catch ex5 As Exception
-                        Dim Temp_Value_23(-1) As String
-                        Temp_Value_23 = DataColumnToArray(MasterBaseDataSet.Tables("set"), "name_gatherer")
-                        Dim Index_c As Integer = Array.IndexOf(Temp_Value_23, MasterBaseDataSet.Tables("card").Rows(ii).Item("set"))
+                        Dim Set_Names_Gatherer(-1) As String
+                        Set_Names_Gatherer = DataColumnToArray(MasterBaseDataSet.Tables("set"), "name_gatherer")
+                        Dim Index_c As Integer = Array.IndexOf(Set_Names_Gatherer, MasterBaseDataSet.Tables("card").Rows(ii).Item("set"))
                         ' When the stored set code is "t" followed by the official code, the
                         ' literal text "skip" is passed as the address. The name search then runs
                         ' only if that call throws.
-                        If LCase(Temp_Value_6(0)) = "t" + LCase(MasterBaseDataSet.Tables("set").Rows(Index_c).Item("code_official")) Then
+                        If LCase(SetCode_Number(0)) = "t" + LCase(MasterBaseDataSet.Tables("set").Rows(Index_c).Item("code_official")) Then
                            URL_Good_3 = "skip"
                         Else
                            URL_Good_3 = Replace(Replace(URL_scryfall_scan, "[scryfall_setcode]", LCase(MasterBaseDataSet.Tables("set").Rows(Index_c).Item("code_official"))), "[card_number]", MasterBaseDataSet.Tables("card").Rows(ii).Item("number"))
@@ -107,9 +107,9 @@ Partial Public Class FenetrePrincipale
                         Catch ex6 As Exception
                            ' This request, unlike the other lookups, is not followed by the
                            ' Scryfall_delay pause.
-                           Dim URL_2_2 As String = URL_scryfall_search + MasterBaseDataSet.Tables("card").Rows(ii).Item("name") + "%E2%80%9D+set%3A" + LCase(Temp_Value_6(0)) + "+lang=en&unique=prints"
-                           Dim Temp_Value_20 As String = CodeSourceDirect(URL_2_2)
-                           URL_Good_3 = Scan_link(Temp_Value_20, MasterBaseDataSet.Tables("card").Rows(ii).Item("name"), URL_scryfall_card)
+                           Dim URL_2_2 As String = URL_scryfall_search + MasterBaseDataSet.Tables("card").Rows(ii).Item("name") + "%E2%80%9D+set%3A" + LCase(SetCode_Number(0)) + "+lang=en&unique=prints"
+                           Dim Search_Page As String = CodeSourceDirect(URL_2_2)
+                           URL_Good_3 = Scan_link(Search_Page, MasterBaseDataSet.Tables("card").Rows(ii).Item("name"), URL_scryfall_card)
                            Bmp_Final = CodeSourceSpecialPicture(URL_Good_3, "")
                         End Try
                      End Try
@@ -158,16 +158,16 @@ Partial Public Class FenetrePrincipale
                      Bmp_Final_2 = CodeSourceSpecialPicture(Replace(Replace(Replace(URL_Good_3, "sa", "as"), "sb", "bs"), "ba", "ab"), "")
                   Catch ex4 As Exception
                      Try
-                        Dim URL_2_1 As String = Replace(Replace(URL_scryfall_card, "[card_number]", Temp_Value_6(1)), "[scryfall_setcode]", LCase(Temp_Value_6(0)))
-                        Dim Temp_Value_8 As String = CodeSourceDirect(URL_2_1)
+                        Dim URL_2_1 As String = Replace(Replace(URL_scryfall_card, "[card_number]", SetCode_Number(1)), "[scryfall_setcode]", LCase(SetCode_Number(0)))
+                        Dim Card_Page_Set_Number As String = CodeSourceDirect(URL_2_1)
                         Thread.Sleep(Scryfall_delay)
-                        URL_Good_3 = Scan_link(Temp_Value_8, MasterBaseDataSet.Tables("card").Rows(ii).Item("name"), URL_scryfall_card)
+                        URL_Good_3 = Scan_link(Card_Page_Set_Number, MasterBaseDataSet.Tables("card").Rows(ii).Item("name"), URL_scryfall_card)
                         Bmp_Final_2 = CodeSourceSpecialPicture(URL_Good_3, "")
                      Catch ex5 As Exception
-                        Dim Temp_Value_23(-1) As String
-                        Temp_Value_23 = DataColumnToArray(MasterBaseDataSet.Tables("set"), "name_gatherer")
-                        Dim Index_c As Integer = Array.IndexOf(Temp_Value_23, MasterBaseDataSet.Tables("card").Rows(ii).Item("set"))
-                        If LCase(Temp_Value_6(0)) = "t" + LCase(MasterBaseDataSet.Tables("set").Rows(Index_c).Item("code_official")) Then
+                        Dim Set_Names_Gatherer(-1) As String
+                        Set_Names_Gatherer = DataColumnToArray(MasterBaseDataSet.Tables("set"), "name_gatherer")
+                        Dim Index_c As Integer = Array.IndexOf(Set_Names_Gatherer, MasterBaseDataSet.Tables("card").Rows(ii).Item("set"))
+                        If LCase(SetCode_Number(0)) = "t" + LCase(MasterBaseDataSet.Tables("set").Rows(Index_c).Item("code_official")) Then
                            URL_Good_3 = "skip"
                         Else
                            URL_Good_3 = Replace(Replace(URL_scryfall_scan, "[scryfall_setcode]", LCase(MasterBaseDataSet.Tables("set").Rows(Index_c).Item("code_official"))), "[card_number]", MasterBaseDataSet.Tables("card").Rows(ii).Item("number"))
@@ -175,9 +175,9 @@ Partial Public Class FenetrePrincipale
                         Try
                            Bmp_Final_2 = CodeSourceSpecialPicture(URL_Good_3, "")
                         Catch ex6 As Exception
-                           Dim URL_2_2 As String = URL_scryfall_search + MasterBaseDataSet.Tables("card").Rows(ii).Item("name") + "%E2%80%9D+set%3A" + LCase(Temp_Value_6(0)) + "+lang=en&unique=prints"
-                           Dim Temp_Value_20 As String = CodeSourceDirect(URL_2_2)
-                           URL_Good_3 = Scan_link(Temp_Value_20, MasterBaseDataSet.Tables("card").Rows(ii).Item("name"), URL_scryfall_card)
+                           Dim URL_2_2 As String = URL_scryfall_search + MasterBaseDataSet.Tables("card").Rows(ii).Item("name") + "%E2%80%9D+set%3A" + LCase(SetCode_Number(0)) + "+lang=en&unique=prints"
+                           Dim Search_Page As String = CodeSourceDirect(URL_2_2)
+                           URL_Good_3 = Scan_link(Search_Page, MasterBaseDataSet.Tables("card").Rows(ii).Item("name"), URL_scryfall_card)
                            Bmp_Final_2 = CodeSourceSpecialPicture(URL_Good_3, "")
                         End Try
                      End Try
@@ -225,16 +225,16 @@ Partial Public Class FenetrePrincipale
                      Bmp_Final = CodeSourceSpecialPicture(Replace(Replace(Replace(URL_Good_3, "sa", "as"), "sb", "bs"), "ba", "ab"), "")
                   Catch ex4 As Exception
                      Try
-                        Dim URL_2_1 As String = Replace(Replace(URL_scryfall_card, "[card_number]", Temp_Value_6(1)), "[scryfall_setcode]", LCase(Temp_Value_6(0)))
-                        Dim Temp_Value_8 As String = CodeSourceDirect(URL_2_1)
+                        Dim URL_2_1 As String = Replace(Replace(URL_scryfall_card, "[card_number]", SetCode_Number(1)), "[scryfall_setcode]", LCase(SetCode_Number(0)))
+                        Dim Card_Page_Set_Number As String = CodeSourceDirect(URL_2_1)
                         Thread.Sleep(Scryfall_delay)
-                        URL_Good_3 = Scan_link(Temp_Value_8, MasterBaseDataSet.Tables("card").Rows(ii).Item("name"), URL_scryfall_card)
+                        URL_Good_3 = Scan_link(Card_Page_Set_Number, MasterBaseDataSet.Tables("card").Rows(ii).Item("name"), URL_scryfall_card)
                         Bmp_Final = CodeSourceSpecialPicture(URL_Good_3, "")
                      Catch ex5 As Exception
-                        Dim Temp_Value_23(-1) As String
-                        Temp_Value_23 = DataColumnToArray(MasterBaseDataSet.Tables("set"), "name_gatherer")
-                        Dim Index_c As Integer = Array.IndexOf(Temp_Value_23, MasterBaseDataSet.Tables("card").Rows(ii).Item("set"))
-                        If LCase(Temp_Value_6(0)) = "t" + LCase(MasterBaseDataSet.Tables("set").Rows(Index_c).Item("code_official")) Then
+                        Dim Set_Names_Gatherer(-1) As String
+                        Set_Names_Gatherer = DataColumnToArray(MasterBaseDataSet.Tables("set"), "name_gatherer")
+                        Dim Index_c As Integer = Array.IndexOf(Set_Names_Gatherer, MasterBaseDataSet.Tables("card").Rows(ii).Item("set"))
+                        If LCase(SetCode_Number(0)) = "t" + LCase(MasterBaseDataSet.Tables("set").Rows(Index_c).Item("code_official")) Then
                            URL_Good_3 = "skip"
                         Else
                            URL_Good_3 = Replace(Replace(URL_scryfall_scan, "[scryfall_setcode]", LCase(MasterBaseDataSet.Tables("set").Rows(Index_c).Item("code_official"))), "[card_number]", MasterBaseDataSet.Tables("card").Rows(ii).Item("number"))
@@ -242,9 +242,9 @@ Partial Public Class FenetrePrincipale
                         Try
                            Bmp_Final = CodeSourceSpecialPicture(URL_Good_3, "")
                         Catch ex6 As Exception
-                           Dim URL_2_2 As String = URL_scryfall_search + MasterBaseDataSet.Tables("card").Rows(ii).Item("name") + "%E2%80%9D+set%3A" + LCase(Temp_Value_6(0)) + "+lang=en&unique=prints"
-                           Dim Temp_Value_20 As String = CodeSourceDirect(URL_2_2)
-                           URL_Good_3 = Scan_link(Temp_Value_20, MasterBaseDataSet.Tables("card").Rows(ii).Item("name"), URL_scryfall_card)
+                           Dim URL_2_2 As String = URL_scryfall_search + MasterBaseDataSet.Tables("card").Rows(ii).Item("name") + "%E2%80%9D+set%3A" + LCase(SetCode_Number(0)) + "+lang=en&unique=prints"
+                           Dim Search_Page As String = CodeSourceDirect(URL_2_2)
+                           URL_Good_3 = Scan_link(Search_Page, MasterBaseDataSet.Tables("card").Rows(ii).Item("name"), URL_scryfall_card)
                            Bmp_Final = CodeSourceSpecialPicture(URL_Good_3, "")
                         End Try
                      End Try
