@@ -102,18 +102,18 @@ Partial Public Class FenetrePrincipale
         GetLegalityToolStripMenuItem.Enabled = False
 
         ' on récupère le chemin de tous les formats
-        Dim TRY_TO_DELETE As String = ""
+        Dim format_path As String = ""
         Dim files2() As String
         ' GetFileSystemEntries lists files and subfolders alike. If the folder does not exist it
         ' throws, and the rest of the load does not run.
         files2 = System.IO.Directory.GetFileSystemEntries(SoftwareDirectory & "\data\formats\name_official")
-        For Each TRY_TO_DELETE In files2
+        For Each format_path In files2
 
             ' on calcule le nom du format
             Dim format_name As String = ""
             ' Keeps what follows the folder path, then drops the backslash. For
             ' "<folder>\modern.xml" this gives "\modern.xml", then "modern.xml".
-            format_name = Mid(TRY_TO_DELETE, Len(SoftwareDirectory & "\data\formats\name_official") + 1)
+            format_name = Mid(format_path, Len(SoftwareDirectory & "\data\formats\name_official") + 1)
             format_name = Replace(format_name, "\", "")
 
             Dim format_name2 As String() = Split(format_name, ".", , CompareMethod.Binary)
@@ -124,7 +124,7 @@ Partial Public Class FenetrePrincipale
                 ' Each format file must yield a "set" table with a "set_Text" column and an
                 ' "mtg_format" table whose first row holds "name", "name_txt" and "code". Without
                 ' them the lines below throw.
-                Dim reader As XmlReader = XmlReader.Create(TRY_TO_DELETE, New XmlReaderSettings())
+                Dim reader As XmlReader = XmlReader.Create(format_path, New XmlReaderSettings())
 
                 ' on ajoute un set de données à la liste existante
                 ReDim Preserve FormatDataSet(FormatDataSet.Length + 1 - 1)
@@ -158,7 +158,7 @@ Partial Public Class FenetrePrincipale
                 ' to the same format in all of them. Each must already be a non-Nothing array
                 ' here, since its Length is read.
                 ReDim Preserve AvailableFormatPath(AvailableFormatPath.Length + 1 - 1)
-                AvailableFormatPath(AvailableFormatPath.Length - 1) = TRY_TO_DELETE
+                AvailableFormatPath(AvailableFormatPath.Length - 1) = format_path
                 ReDim Preserve AvailableFormatName(AvailableFormatName.Length + 1 - 1)
                 ' Only the first row of "mtg_format" is used; any further rows are ignored.
                 AvailableFormatName(AvailableFormatName.Length - 1) = FormatDataSet(FormatDataSet.Length - 1).Tables("mtg_format").Rows(0)("name")
