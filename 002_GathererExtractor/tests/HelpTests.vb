@@ -28,6 +28,7 @@ Public Class HelpTests
         ProgramRun.OnUI(Sub()
                             Assert.Equal(Lbl_LT(10, 7), news.Text)
                             Assert.Contains(ChrW(&H2014) & "  Adventure cards of Throne of Eldraine are now supported", news.RTBNew.Text)
+                            Assert.Contains("Added management of new colorless mana symbol {C}", news.RTBNew.Text)
                             news.Close()
                         End Sub)
     End Sub
