@@ -224,7 +224,7 @@ Public Module Steps
     ''' <summary>Types the full path in the open file dialog's name box and presses its Save or Open button.</summary>
     Public Sub ChooseFile(path As String)
         ProgramRun.WaitUntil(Function()
-                                 Dim d = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType().Name = "DialogForm" AndAlso x.Visible)
+                                 Dim d = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType().Name = "DialogForm" AndAlso x.Visible AndAlso x.Created)
                                  If d Is Nothing Then Return False
                                  d.Controls.OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
                                  Dim ok = d.Controls.OfType(Of Button).First(Function(b) b.Text = "Save" OrElse b.Text = "Open")
@@ -237,7 +237,7 @@ Public Module Steps
     Public Sub ChooseExport(onePerSet As Boolean, edition As String)
         Dim listShown = True
         ProgramRun.WaitUntil(Function()
-                                 Dim d = Application.OpenForms.OfType(Of MWS_Export).FirstOrDefault(Function(x) x.Visible)
+                                 Dim d = Application.OpenForms.OfType(Of MWS_Export).FirstOrDefault(Function(x) x.Visible AndAlso x.Created)
                                  If d Is Nothing Then Return False
                                  If onePerSet Then d.RadioButton_OnePerSet.Checked = True Else d.RadioButton_SingleSet.Checked = True
                                  listShown = edition Is Nothing OrElse d.ComboBox_ChooseEd.Visible

@@ -78,7 +78,7 @@ Public Class HelpTests
         ProgramRun.Form.BeginInvoke(open)
         Dim dialog As T = Nothing
         ProgramRun.WaitUntil(Function()
-                                 dialog = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+                                 dialog = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible AndAlso f.Created)
                                  Return dialog IsNot Nothing
                              End Function, 60)
         Return dialog

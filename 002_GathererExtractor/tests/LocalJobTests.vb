@@ -11,7 +11,7 @@ Module LocalJobs
     Public Function Shown(Of T As Form)() As T
         Dim f As T = Nothing
         ProgramRun.WaitUntil(Function()
-                                 f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
+                                 f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso x.Created)
                                  Return f IsNot Nothing
                              End Function, 30)
         Return f

@@ -80,8 +80,17 @@ Public Class ProgramRun
         Form.BeginInvoke(New Action(AddressOf item.PerformClick))
     End Sub
 
+    ''' <summary>
+    ''' Waits for the condition, then for the window's thread to go idle: Mono runs queued calls,
+    ''' this check among them, inside a handler that shows a control, and the handler must end first.
+    ''' </summary>
     Public Shared Sub WaitUntil(cond As Func(Of Boolean), Optional seconds As Integer = 120)
         WaitFor(Function() OnUI(cond), seconds)
+        Dim idle = False
+        Dim onIdle As EventHandler = Sub(s, e) idle = True
+        OnUI(Sub() AddHandler Application.Idle, onIdle)
+        WaitFor(Function() idle, seconds)
+        OnUI(Sub() RemoveHandler Application.Idle, onIdle)
     End Sub
 
     Private Shared Sub WaitFor(cond As Func(Of Boolean), seconds As Integer)
