@@ -500,7 +500,6 @@ Partial Public Class FenetrePrincipale
 
             objStream.SaveToFile(sauv_dlg.FileName)
             objStream.Close()
-            objStream = Nothing
 
             Cursor.Current = Cursors.Default
 

@@ -358,7 +358,6 @@ Partial Public Class FenetrePrincipale
         If e.Error IsNot Nothing Then
             Disconnect_Sources()
             LabelInfo.Text = e.Error.Message
-            ToolStripButton_Connect.Enabled = True
             MenuStrip_FenetrePrincipale.Enabled = True
             Exit Sub
         End If
