@@ -26,7 +26,8 @@ Partial Public Class FenetrePrincipale
         encoder.Open()
         encoder.Position = 0
         encoder.Charset = "UTF-8"
-        encoder.LineSeparator = vbCr
+        ' 13 is adCR: each line ends at a carriage return.
+        encoder.LineSeparator = 13
         encoder.LoadFromFile(_bdd_filename)
         Dim ArrayCard() As String = DataColumnToArray(MasterBaseDataSet.Tables("card"), "id")
         Dim ArraySet() As String = DataColumnToArray(MasterBaseDataSet.Tables("set"), "name_gatherer")

@@ -39,8 +39,7 @@ Namespace ADODB
         Public Property Position As Integer
 
         ''' <summary>
-        ''' Takes the separator itself as a String (callers assign vbCr late-bound) or the numeric
-        ''' forms 13 (CR), 10 (LF) and -1 (CR LF, the default).
+        ''' Takes the numeric forms 13 (CR), 10 (LF) and -1 (CR LF, the default).
         ''' </summary>
         Public Property LineSeparator As Object
             Get
@@ -51,15 +50,11 @@ Namespace ADODB
                 End Select
             End Get
             Set(value As Object)
-                If TypeOf value Is String Then
-                    _separator = value
-                Else
-                    Select Case CInt(value)
-                        Case 13 : _separator = vbCr
-                        Case 10 : _separator = vbLf
-                        Case Else : _separator = vbCrLf
-                    End Select
-                End If
+                Select Case CInt(value)
+                    Case 13 : _separator = vbCr
+                    Case 10 : _separator = vbLf
+                    Case Else : _separator = vbCrLf
+                End Select
             End Set
         End Property
 
