@@ -31,10 +31,10 @@ Partial Public Class Options
         ' not change.
         Update_BDD_Setcode()
 
-        ' Status is recomputed only when a scan path setting changed; other changes keep the
-        ' stored status.
+        ' Status is recomputed only when the status display was turned back on or a scan path
+        ' setting changed; other changes keep the stored status.
         If Options_Scan_ShowStatus.Value Then
-            If Options_Scan_Directory.Value <> Options_Scan_Directory.PreviousValue Or Options_Scan_CreateSubDir.Value <> Options_Scan_CreateSubDir.PreviousValue Or Options_Scan_Nomenclature.Value <> Options_Scan_Nomenclature.PreviousValue Or Options_Scan_SubDirType.Value <> Options_Scan_SubDirType.PreviousValue Or Options_Scan_Format.Value <> Options_Scan_Format.PreviousValue Then
+            If Options_Scan_ShowStatus.Value <> Options_Scan_ShowStatus.PreviousValue Or Options_Scan_Directory.Value <> Options_Scan_Directory.PreviousValue Or Options_Scan_CreateSubDir.Value <> Options_Scan_CreateSubDir.PreviousValue Or Options_Scan_Nomenclature.Value <> Options_Scan_Nomenclature.PreviousValue Or Options_Scan_SubDirType.Value <> Options_Scan_SubDirType.PreviousValue Or Options_Scan_Format.Value <> Options_Scan_Format.PreviousValue Then
                 For i = 0 To FenetrePrincipale.MasterBaseDataSet.Tables("card").Rows.Count - 1
                     FenetrePrincipale.MasterBaseDataSet.Tables("card").Rows(i)("status") = FenetrePrincipale.Etablir_Status(FenetrePrincipale.MasterBaseDataSet.Tables("card").Rows(i))
                 Next

@@ -165,6 +165,27 @@ Public Class LocalJobTests
     End Sub
 
     <Fact>
+    Public Sub StatusDisplayTurnedBackOnWorksTheStatusesOutAgain()
+        HaveCards()
+        Dim saved = Snapshot()
+        Try
+            For Each showStatus In {False, True}
+                Dim o = Open(Of Options)(f.OptionsToolStripMenuItem)
+                ProgramRun.OnUI(Sub()
+                                    o.CheckBox_ShowStatus.Checked = showStatus
+                                    o.RadioButton_Fullname.Checked = True
+                                End Sub)
+                Press(o.Button_OK)
+                Closed(o)
+            Next
+            Assert.DoesNotContain("-1", ProgramRun.Cards().Select(Function(c) CStr(c("status"))))
+        Finally
+            ProgramRun.OnUI(Sub() Options_Scan_SubDirType.Value = "Code")
+            Restore(saved)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub OptionsLanguageMenuTicksTwoDownloadLanguagesAndQuitWritesTheChoice()
         Dim saved = Snapshot()
         Dim o = Open(Of Options)(f.OptionsToolStripMenuItem)
