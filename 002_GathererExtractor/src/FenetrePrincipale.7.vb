@@ -1829,11 +1829,13 @@ Partial Public Class FenetrePrincipale
                 Invoke(New deleg11(AddressOf UpdateProgressBar_Total), 100 * (selected_edition_before + 1) / _EditionSelected_Row.Length)
 
                 ' An edition is flagged fully_handled only after a detail phase that was not
-                ' cancelled.
+                ' cancelled. The set grid shows the set table, so both change on the window's thread.
                 If (nbre_tache = 2 Or nbre_tache = 4) And worker.CancellationPending = False Then
 
-                    MasterBaseDataSet.Tables("set").Rows(_EditionSelected_Row(selected_edition_before))("fully_handled") = True
-                    DataGridView_Editions.Invalidate()
+                    Invoke(New deleg5(Sub()
+                                          MasterBaseDataSet.Tables("set").Rows(_EditionSelected_Row(selected_edition_before))("fully_handled") = True
+                                          DataGridView_Editions.Invalidate()
+                                      End Sub))
                 End If
 
                 '----------------------------------------------------

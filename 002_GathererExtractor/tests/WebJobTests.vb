@@ -48,9 +48,11 @@ Public Class WebJobTests
         Assert.Contains("FR//True", File.ReadAllText(Path.Combine(ProgramRun.Dir, "data", "settings", "LanguageToDownload.cfg")))
         Assert.Contains("CN//True", File.ReadAllText(Path.Combine(ProgramRun.Dir, "data", "settings", "LanguageToDownload.cfg")))
         ProgramRun.OnUI(Sub() Options_GetPricing.Value = True)
+        Control.CheckForIllegalCrossThreadCalls = True
         Try
             ProgramRun.RunTask(f.DownloadAllToolStripMenuItem)
         Finally
+            Control.CheckForIllegalCrossThreadCalls = False
             ProgramRun.OnUI(Sub() Options_GetPricing.Value = False)
             WebJobs.ToggleDownloadLanguage(f.ToolStripSplitButtonLanguage, "FR", "CN")
         End Try
