@@ -36,8 +36,9 @@ Module LocalJobs
         ProgramRun.OnUI(Sub() target.GetType().GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {args}))
     End Sub
 
+    ''' <summary>Waits until the dialog is gone: Mono hides it first and, while its window unmaps, runs queued calls before ShowDialog returns.</summary>
     Public Sub Closed(f As Form)
-        ProgramRun.WaitUntil(Function() Not f.Visible, 60)
+        ProgramRun.WaitUntil(Function() Not f.Visible AndAlso Not f.IsHandleCreated, 60)
     End Sub
 
     ''' <summary>Every file under data (the autosave left out), to be put back with Restore.</summary>
@@ -448,13 +449,14 @@ Public Class LocalJobTests
             Press(o.Button_RemoveException)
             Assert.Equal(0, ProgramRun.OnUI(Function() o.DataGrid_Exceptions.RowCount))
 
-            page("panel_scans")
+            ' Chosen before the page is shown: Mono's X11 layer can hand a just-shown preview its first size back late.
             ProgramRun.OnUI(Sub()
                                 o.ComboBox_Extension.SelectedItem = ".png"
                                 o.TrackBar_ScanQuality.Value = 40
                                 o.TrackBar_ScanBrightness.Value = -20
                                 o.ComboBox_ScanType.SelectedItem = "Art cropped"
                             End Sub)
+            page("panel_scans")
             Assert.EndsWith("(png): 8 bits", ProgramRun.OnUI(Function() o.GroupBox_ScanQuality.Text))
             Assert.EndsWith(": -20", ProgramRun.OnUI(Function() o.GroupBox_ScanBrightness.Text))
             Assert.Equal(New Size(86, 63), ProgramRun.OnUI(Function() o.PictureBoxTestScan.Size))

@@ -117,7 +117,9 @@ Public Class ProgramRun
         Return text
     End Function
 
+    ''' <summary>Hides the window first: Mono aborting its thread at exit in the middle of a paint can hang the test process.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
+        If Form IsNot Nothing Then OnUI(AddressOf Form.Hide)
         If Server IsNot Nothing AndAlso Not Server.HasExited Then Server.Kill()
     End Sub
 End Class
